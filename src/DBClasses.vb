@@ -12,9 +12,7 @@ Public Class DBClasses
     Dim strSQL As String
 
     Dim AppIniFile As String
-    Private Declare Auto Function GetPrivateProfileStringW Lib "kernel32" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
-    Private Declare Function WritePrivateProfileStringA Lib "kernel32.dll" (ByVal lpSection As String, ByVal lpSetting As String, ByVal lpValue As String, ByVal lpFileName As String) As Long
 
     Sub Load_Datagrid(ByVal strSQL As String, ByRef DataGridView1 As System.Windows.Forms.DataGridView, ByRef dataTable1 As DataTable, ByRef dtSet As DataSet, ByRef oleConn1 As SqlConnection, ByRef dtCmd As SqlDataAdapter, ByRef DS_Counttext As String, cbldr As SqlCommandBuilder, ByRef bSource As BindingSource)
         Dim strConn As String

@@ -323,7 +323,7 @@ Partial Public Class Form1
                 viewColumn1.UseDefaultText = True
                 viewColumn1.DefaultText = ""
 
-                viewColumn1.Image = System.Drawing.Image.FromFile(Application.StartupPath + "\images\document_orientation_portrait.png")
+                viewColumn1.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/images/document_orientation_portrait.png")
                 viewColumn1.TextAlignment = ContentAlignment.MiddleCenter
                 viewColumn1.ImageAlignment = ContentAlignment.MiddleCenter
 
@@ -352,7 +352,7 @@ Partial Public Class Form1
                     viewColumn4.UseDefaultText = True
                     viewColumn4.DefaultText = ""
 
-                    viewColumn4.Image = System.Drawing.Image.FromFile(Application.StartupPath + "\images\delete.png")
+                    viewColumn4.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/images/delete.png")
                     viewColumn4.TextAlignment = ContentAlignment.MiddleCenter
                     viewColumn4.ImageAlignment = ContentAlignment.MiddleCenter
 

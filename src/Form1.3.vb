@@ -192,7 +192,7 @@ Partial Public Class Form1
             CommandColumn1_1.Name = "CommandColumn1_1"
             CommandColumn1_1.UseDefaultText = True
             CommandColumn1_1.DefaultText = ""
-            CommandColumn1_1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "\images\document_orientation_portrait.png")
+            CommandColumn1_1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/images/document_orientation_portrait.png")
             CommandColumn1_1.TextAlignment = System.Drawing.ContentAlignment.MiddleCenter
             CommandColumn1_1.ImageAlignment = System.Drawing.ContentAlignment.MiddleCenter
             CommandColumn1_1.FieldName = "Docid"

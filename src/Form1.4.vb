@@ -437,7 +437,7 @@ NextP:
                 c2.UseDefaultText = True
                 c2.DefaultText = ""
                 ' Image.FromFile throws if the image is missing. This runs outside the Try.
-                c2.Image = Image.FromFile(Application.StartupPath & "\images\document_orientation_portrait.png")
+                c2.Image = Image.FromFile(Application.StartupPath & "/images/document_orientation_portrait.png")
 
                 c2.TextAlignment = ContentAlignment.MiddleCenter
                 c2.ImageAlignment = ContentAlignment.MiddleCenter

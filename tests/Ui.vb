@@ -1,0 +1,84 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs a scenario on a UI thread of its own, as the program's start does, and answers the
+''' windows it opens the way a user would: each expected window gets its step when it shows, in
+''' the order given, and every message box is read and closed.
+''' </summary>
+Public Class Ui
+    Private ReadOnly steps As New List(Of Tuple(Of Type, Action(Of Form)))
+    Private failure As Exception
+
+    ''' <summary>The texts of the message boxes shown, in order.</summary>
+    Public ReadOnly Property Messages As New List(Of String)
+
+    ''' <summary>The button that closes the next message boxes.</summary>
+    Public Property MessageAnswer As DialogResult = DialogResult.OK
+
+    ''' <summary>When a window of type T shows, runs act on it.</summary>
+    Public Sub [When](Of T As Form)(act As Action(Of T))
+        steps.Add(Tuple.Create(GetType(T), New Action(Of Form)(Sub(f) act(CType(f, T)))))
+    End Sub
+
+    ''' <summary>Gives a fresh settings folder for the program (its INI file and tmp folder).</summary>
+    Public Shared Function FreshSettings() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "d2a-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", folder)
+        Return folder
+    End Function
+
+    Public Shared Function Run(scenario As Action(Of Ui), Optional seconds As Integer = 180) As Ui
+        Dim ui As New Ui
+        Dim thread As New Thread(
+            Sub()
+                Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
+                AddHandler timer.Tick, AddressOf ui.Tick
+                timer.Start()
+                Try
+                    scenario(ui)
+                Catch ex As Exception
+                    If ui.failure Is Nothing Then ui.failure = ex
+                End Try
+                timer.Stop()
+                For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                    f.Dispose()
+                Next
+            End Sub)
+        thread.SetApartmentState(ApartmentState.STA)
+        thread.IsBackground = True
+        thread.Start()
+        If Not thread.Join(seconds * 1000) Then Throw New TimeoutException("Szenario nicht beendet; offene Schritte: " & ui.steps.Count & ", Meldungen: " & String.Join(" | ", ui.Messages))
+        If ui.failure IsNot Nothing Then Throw New Exception("Szenario fehlgeschlagen; Meldungen: " & String.Join(" | ", ui.Messages), ui.failure)
+        Assert.True(ui.steps.Count = 0, "Nicht erschienene Fenster: " & String.Join(", ", ui.steps.Select(Function(s) s.Item1.Name)))
+        Return ui
+    End Function
+
+    Private Sub Tick(sender As Object, e As EventArgs)
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
+            If failure IsNot Nothing Then
+                f.Close()
+            ElseIf f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = MessageAnswer
+            ElseIf steps.Count > 0 AndAlso steps(0).Item1.IsInstanceOfType(f) Then
+                Dim act = steps(0).Item2
+                steps.RemoveAt(0)
+                f.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        Try
+                            act(f)
+                        Catch ex As Exception
+                            Console.Error.WriteLine(ex)
+                            If failure Is Nothing Then failure = ex
+                        End Try
+                    End Sub))
+                Return
+            End If
+        Next
+    End Sub
+End Class
