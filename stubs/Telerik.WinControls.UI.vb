@@ -370,7 +370,7 @@ Namespace Telerik.WinControls.UI
 
         Default Public ReadOnly Property Item(index As Integer) As RadListDataItem
             Get
-                Return owner.BaseItems(index)
+                Return owner.ToItem(owner.BaseItems(index))
             End Get
         End Property
 
@@ -408,14 +408,18 @@ Namespace Telerik.WinControls.UI
         ''' <summary>The selected entry as a list item, also when the list is bound to a data source.</summary>
         Public Shadows Property SelectedItem As RadListDataItem
             Get
-                Dim current = MyBase.SelectedItem
-                If current Is Nothing OrElse TypeOf current Is RadListDataItem Then Return current
-                Return New RadListDataItem(GetItemText(current)) With {.Value = SelectedValue, .DataBoundItem = current, .Selected = True}
+                Return ToItem(MyBase.SelectedItem)
             End Get
             Set(value As RadListDataItem)
                 MyBase.SelectedItem = value
             End Set
         End Property
+
+        ''' <summary>An entry as a list item; an entry of a data source is wrapped with its text and value.</summary>
+        Friend Function ToItem(entry As Object) As RadListDataItem
+            If entry Is Nothing OrElse TypeOf entry Is RadListDataItem Then Return entry
+            Return New RadListDataItem(GetItemText(entry)) With {.Value = FilterItemOnProperty(entry, ValueMember), .DataBoundItem = entry}
+        End Function
 
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)

@@ -19,9 +19,32 @@ Public Class Ui
     ''' <summary>The button that closes the next message boxes.</summary>
     Public Property MessageAnswer As DialogResult = DialogResult.OK
 
+    ''' <summary>
+    ''' The program reads its images beside Application.StartupPath, which under the test host is
+    ''' the host's folder: they are put there once.
+    ''' </summary>
+    Shared Sub New()
+        Dim images = Path.Combine(Application.StartupPath, "images")
+        Directory.CreateDirectory(images)
+        For Each file In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "images"))
+            IO.File.Copy(file, Path.Combine(images, Path.GetFileName(file)), True)
+        Next
+    End Sub
+
     ''' <summary>When a window of type T shows, runs act on it.</summary>
     Public Sub [When](Of T As Form)(act As Action(Of T))
         steps.Add(Tuple.Create(GetType(T), New Action(Of Form)(Sub(f) act(CType(f, T)))))
+    End Sub
+
+    ''' <summary>When a file dialog shows, types the files' full names and presses its Open button.</summary>
+    Public Sub WhenFileDialog(ParamArray files As String())
+        steps.Add(Tuple.Create(GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic), New Action(Of Form)(
+            Sub(f)
+                Dim dialog = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                Dim field = Function(name As String) dialog.GetType().BaseType.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                CType(field("fileNameComboBox"), ComboBox).Text = If(files.Length = 1, files(0), String.Join(" ", files.Select(Function(n) """" & n & """")))
+                CType(field("openSaveButton"), Button).PerformClick()
+            End Sub)))
     End Sub
 
     ''' <summary>Gives a fresh settings folder for the program (its INI file and tmp folder).</summary>
@@ -32,7 +55,7 @@ Public Class Ui
         Return folder
     End Function
 
-    Public Shared Function Run(scenario As Action(Of Ui), Optional seconds As Integer = 180) As Ui
+    Public Shared Function Run(scenario As Action(Of Ui), Optional seconds As Integer = 60) As Ui
         Dim ui As New Ui
         Dim thread As New Thread(
             Sub()
@@ -41,6 +64,8 @@ Public Class Ui
                 timer.Start()
                 Try
                     scenario(ui)
+                Catch ex As ThreadAbortException
+                    Thread.ResetAbort()
                 Catch ex As Exception
                     If ui.failure Is Nothing Then ui.failure = ex
                 End Try
@@ -58,27 +83,27 @@ Public Class Ui
         Return ui
     End Function
 
+    ''' <summary>Acts like a user on the window in front: the last one shown that is still visible.</summary>
     Private Sub Tick(sender As Object, e As EventArgs)
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
-            If failure IsNot Nothing Then
-                f.Close()
-            ElseIf f.GetType().Name = "MessageBoxForm" Then
-                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = MessageAnswer
-            ElseIf steps.Count > 0 AndAlso steps(0).Item1.IsInstanceOfType(f) Then
-                Dim act = steps(0).Item2
-                steps.RemoveAt(0)
-                f.BeginInvoke(New MethodInvoker(
-                    Sub()
-                        Try
-                            act(f)
-                        Catch ex As Exception
-                            Console.Error.WriteLine(ex)
-                            If failure Is Nothing Then failure = ex
-                        End Try
-                    End Sub))
-                Return
-            End If
-        Next
+        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible)
+        If f Is Nothing Then Return
+        If f.GetType().Name = "MessageBoxForm" Then
+            Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            f.DialogResult = MessageAnswer
+        ElseIf steps.Count > 0 AndAlso steps(0).Item1.IsInstanceOfType(f) Then
+            Dim act = steps(0).Item2
+            steps.RemoveAt(0)
+            f.BeginInvoke(New MethodInvoker(
+                Sub()
+                    Try
+                        act(f)
+                    Catch ex As Exception When Not TypeOf ex Is ThreadAbortException
+                        ' A failed step ends the scenario at once: its windows are left, not closed,
+                        ' as closing the login would end the program and the test run with it.
+                        failure = ex
+                        Thread.CurrentThread.Abort()
+                    End Try
+                End Sub))
+        End If
     End Sub
 End Class
