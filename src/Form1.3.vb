@@ -367,7 +367,7 @@ Partial Public Class Form1
         Else
             strSQL1 = "DELETE FROM Archiv WHERE (Docid=" & Trim(Docid) & ")"
             error_text1 = oDBClasses.ExecSQLSQLMySql(strSQL1)
-            strSQL1 = "DELETE FROM dokumente WHERE (id=" & Trim(Docid) & ")"
+            strSQL1 = "DELETE FROM Dokumente WHERE (id=" & Trim(Docid) & ")"
             error_text2 = oDBClasses.ExecSQLSQLMySql(strSQL1)
         End If
 

@@ -1,4 +1,6 @@
 ' Stand-in for WPF's Microsoft.Win32.OpenFileDialog, which Mono lacks, over the WinForms dialog.
+' It gives the chosen paths in Windows form, with backslashes, as the WPF dialog does; Mono takes
+' them with MONO_IOMAP=all.
 Namespace Microsoft.Win32
 
     Public Class OpenFileDialog
@@ -12,8 +14,8 @@ Namespace Microsoft.Win32
         Public Function ShowDialog() As Boolean?
             Using dialog As New System.Windows.Forms.OpenFileDialog With {.FileName = FileName, .Filter = Filter, .InitialDirectory = InitialDirectory, .Multiselect = Multiselect, .Title = Title}
                 If dialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Return False
-                FileName = dialog.FileName
-                FileNames = dialog.FileNames
+                FileNames = dialog.FileNames.Select(Function(name) name.Replace("/"c, "\"c)).ToArray()
+                FileName = FileNames(0)
                 Return True
             End Using
         End Function

@@ -77,7 +77,11 @@ Public Class Ui
         thread.SetApartmentState(ApartmentState.STA)
         thread.IsBackground = True
         thread.Start()
-        If Not thread.Join(seconds * 1000) Then Throw New TimeoutException("Szenario nicht beendet; offene Schritte: " & ui.steps.Count & ", Meldungen: " & String.Join(" | ", ui.Messages))
+        If Not thread.Join(seconds * 1000) Then
+            thread.Abort()
+            thread.Join(10000)
+            Throw New TimeoutException("Szenario nicht beendet; offene Schritte: " & ui.steps.Count & ", Meldungen: " & String.Join(" | ", ui.Messages))
+        End If
         If ui.failure IsNot Nothing Then Throw New Exception("Szenario fehlgeschlagen; Meldungen: " & String.Join(" | ", ui.Messages), ui.failure)
         Assert.True(ui.steps.Count = 0, "Nicht erschienene Fenster: " & String.Join(", ", ui.steps.Select(Function(s) s.Item1.Name)))
         Return ui
