@@ -1,4 +1,8 @@
-' Stand-in for BitMiracle.Docotic.Pdf: a PDF's pages, their text and their rendering to PNG.
+' Stand-in for BitMiracle.Docotic.Pdf: a PDF's pages, their text (read by the served package
+' PdfPig) and their rendering to PNG (by Debian's pdftoppm, poppler-utils).
+Imports System.Drawing.Imaging
+Imports System.IO
+
 Namespace BitMiracle.Docotic
 
     Public NotInheritable Class LicenseManager
@@ -19,35 +23,52 @@ Namespace BitMiracle.Docotic.Pdf
 
     Public Class PdfRgbColor
         Public Sub New(red As Integer, green As Integer, blue As Integer)
-            Me.Red = red
-            Me.Green = green
-            Me.Blue = blue
         End Sub
-
-        Public ReadOnly Property Red As Integer
-        Public ReadOnly Property Green As Integer
-        Public ReadOnly Property Blue As Integer
     End Class
 
+    ''' <summary>How a page is drawn: the resolution in dots per inch on a white background.</summary>
     Public Class PdfDrawOptions
         Public Property BackgroundColor As PdfRgbColor
         Public Property HorizontalResolution As Double
         Public Property VerticalResolution As Double
 
         Public Shared Function Create() As PdfDrawOptions
-            Return New PdfDrawOptions
+            Return New PdfDrawOptions With {.HorizontalResolution = 72, .VerticalResolution = 72}
         End Function
     End Class
 
     Public Class PdfPage
+        Private ReadOnly document As PdfDocument
+        Private ReadOnly number As Integer
+
+        Friend Sub New(document As PdfDocument, number As Integer)
+            Me.document = document
+            Me.number = number
+        End Sub
+
+        ''' <summary>A turn of the page, clockwise, on top of the one the file gives it.</summary>
         Public Property Rotation As PdfRotation
 
         Public Function GetText() As String
-            Throw New NotSupportedException()
+            Return document.Content.GetPage(number).Text
         End Function
 
+        ''' <summary>Draws the page into a PNG file.</summary>
         Public Sub Save(fileName As String, options As PdfDrawOptions)
-            Throw New NotSupportedException()
+            Dim target = Path.GetFullPath(fileName)
+            Dim start As New Diagnostics.ProcessStartInfo("pdftoppm", String.Format(Globalization.CultureInfo.InvariantCulture,
+                "-png -singlefile -f {0} -l {0} -rx {1} -ry {2} ""{3}"" ""{4}""", number, options.HorizontalResolution, options.VerticalResolution,
+                document.FileName.Replace("\"c, "/"c), Path.ChangeExtension(target, Nothing))) With {.UseShellExecute = False, .RedirectStandardError = True}
+            Using pdftoppm = Diagnostics.Process.Start(start)
+                Dim errors = pdftoppm.StandardError.ReadToEnd()
+                pdftoppm.WaitForExit()
+                If pdftoppm.ExitCode <> 0 Then Throw New IOException("Seite nicht gezeichnet: " & errors)
+            End Using
+            If Rotation = PdfRotation.None Then Return
+            Using image As Bitmap = CType(Drawing.Image.FromFile(target), Bitmap).Clone()
+                image.RotateFlip(CType(Rotation, RotateFlipType))
+                image.Save(target, ImageFormat.Png)
+            End Using
         End Sub
     End Class
 
@@ -55,12 +76,23 @@ Namespace BitMiracle.Docotic.Pdf
         Implements IDisposable
 
         Public Sub New(fileName As String)
+            Me.FileName = fileName
+            Content = UglyToad.PdfPig.PdfDocument.Open(File.ReadAllBytes(fileName))
+            Pages = Enumerable.Range(1, Content.NumberOfPages).Select(Function(n) New PdfPage(Me, n)).ToList()
         End Sub
 
+        Friend ReadOnly Property FileName As String
+        Friend ReadOnly Property Content As UglyToad.PdfPig.PdfDocument
+        Public ReadOnly Property Pages As List(Of PdfPage)
+
         Public ReadOnly Property PageCount As Integer
-        Public ReadOnly Property Pages As New List(Of PdfPage)
+            Get
+                Return Pages.Count
+            End Get
+        End Property
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            Content.Dispose()
         End Sub
     End Class
 

@@ -1,7 +1,8 @@
 ' Stand-in for Telerik Document Processing (Telerik.Windows.Documents): the flow document,
 ' spreadsheet and fixed (PDF) types and members that Doc2Archiv calls. The formats are read by
 ' served packages (NPOI for .docx, .xlsx and .xls, RtfPipe for .rtf, HtmlAgilityPack for HTML)
-' and by Debian's catdoc for .doc; a flow document keeps the text, a workbook its cell values.
+' and by Debian's catdoc for .doc; a flow document keeps the text, a workbook its cell values;
+' PDF pages are split by PdfPig.
 Imports System.Collections.ObjectModel
 Imports System.Globalization
 Imports System.IO
@@ -448,31 +449,56 @@ End Namespace
 Namespace Telerik.Windows.Documents.Fixed.FormatProviders.Pdf.Streaming
 
     Public Class PdfPageSource
+        Friend Sub New(document As UglyToad.PdfPig.PdfDocument, number As Integer)
+            Me.Document = document
+            Me.Number = number
+        End Sub
+
+        Friend ReadOnly Property Document As UglyToad.PdfPig.PdfDocument
+        Friend ReadOnly Property Number As Integer
     End Class
 
+    ''' <summary>A PDF read from a stream, page by page.</summary>
     Public Class PdfFileSource
         Implements IDisposable
 
+        Private ReadOnly document As UglyToad.PdfPig.PdfDocument
+
         Public Sub New(input As Stream)
+            Using buffer As New MemoryStream
+                input.CopyTo(buffer)
+                document = UglyToad.PdfPig.PdfDocument.Open(buffer.ToArray())
+            End Using
+            input.Dispose()
+            Pages = Enumerable.Range(1, document.NumberOfPages).Select(Function(n) New PdfPageSource(document, n)).ToArray()
         End Sub
 
         Public ReadOnly Property Pages As PdfPageSource()
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            document.Dispose()
         End Sub
     End Class
 
+    ''' <summary>Writes the pages it is given as a new PDF into the stream when it is disposed.</summary>
     Public Class PdfStreamWriter
         Implements IDisposable
 
+        Private ReadOnly output As Stream
+        Private ReadOnly builder As New UglyToad.PdfPig.Writer.PdfDocumentBuilder
+
         Public Sub New(output As Stream)
+            Me.output = output
         End Sub
 
         Public Sub WritePage(page As PdfPageSource)
-            Throw New NotSupportedException()
+            builder.AddPage(page.Document, page.Number)
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            Dim pdf = builder.Build()
+            output.Write(pdf, 0, pdf.Length)
+            output.Dispose()
         End Sub
     End Class
 

@@ -179,4 +179,63 @@ Public Class ArchiveTests
         Assert.Equal({"mahnung.txt"}, found(2))
     End Sub
 
+    <Fact>
+    Public Sub ArchivePdf_StoresTheTextLayer_OrTheOcrTextOfEachPage()
+        Dim store = Archive.Create()
+        Dim text = Path.Combine(store.ScanFolder, "brief.pdf")
+        Dim scan = Path.Combine(store.ScanFolder, "scan.pdf")
+        Samples.WritePdf(text, False, "Rechnung Nummer 4711")
+        Samples.WritePdf(scan, True, "Mahnung für Müller", "Zweite Seite")
+        InMainWindow(Sub(u, main) ArchiveFiles(u, main, {text, scan}))
+        Dim rows = store.Query("SELECT Dateiname, Inhalt FROM Archiv ORDER BY id").Rows.Cast(Of DataRow).ToList()
+        Assert.Equal({"brief.pdf", "scan.pdf"}, rows.Select(Function(r) r(0).ToString()))
+        Assert.Equal("RECHNUNG NUMMER 4711", Encoding.UTF8.GetString(CType(rows(0)(1), Byte())))
+        Assert.Matches("^ *MAHNUNG FÜR MÜLLER *ZWEITE SEITE *$", Encoding.UTF8.GetString(CType(rows(1)(1), Byte())))
+    End Sub
+
+    <Fact>
+    Public Sub Leistungsnachweise_ArchiveEachPageAsADocument()
+        Dim store = Archive.Create()
+        Dim pdf = Path.Combine(store.ScanFolder, "nachweis.pdf")
+        Samples.WritePdf(pdf, False, "Nachweis Januar", "Nachweis Februar")
+        InMainWindow(Sub(u, main)
+                         main.RadCheckBox1.Checked = True
+                         ArchiveFiles(u, main, {pdf})
+                     End Sub)
+        Dim rows = store.Query("SELECT Inhalt, Docbinary FROM Archiv JOIN Dokumente ON Dokumente.id = Archiv.docid ORDER BY Archiv.id").Rows.Cast(Of DataRow).ToList()
+        Assert.Equal({"NACHWEIS JANUAR", "NACHWEIS FEBRUAR"}, rows.Select(Function(r) Encoding.UTF8.GetString(CType(r(0), Byte()))))
+        For Each row In rows
+            Using page = UglyToad.PdfPig.PdfDocument.Open(CType(row(1), Byte()))
+                Assert.Equal(1, page.NumberOfPages)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SearchResult_ShowsAPdfInTheViewer()
+        Dim store = Archive.Create()
+        Dim pdf = Path.Combine(store.ScanFolder, "brief.pdf")
+        Samples.WritePdf(pdf, False, "Rechnung Nummer 4711", "Seite zwei")
+        Dim shown As String = Nothing
+        InMainWindow(Sub(u, main)
+                         ArchiveFiles(u, main, {pdf})
+                         File.Delete(pdf)
+                         main.RadPageView1.SelectedPage = main.RadPageViewPage2
+                         main.RadTextBox4.Text = "4711"
+                         main.RadButton1.PerformClick()
+                         Archive.ClickCell(main.RadGridView1, main.RadGridView1.Rows(0), "CommandColumn1_1")
+                         shown = main.RadPdfViewer1.Text
+                     End Sub)
+        Assert.Equal("brief.pdf" & Environment.NewLine & "2 Seite(n)", shown)
+    End Sub
+
+    <Fact>
+    Public Sub ScanOnItsSide_IsReadAgainAfterAQuarterTurn()
+        Dim store = Archive.Create()
+        Dim scan = Path.Combine(store.ScanFolder, "quer.pdf")
+        Samples.WritePdf(scan, True, True, {"Rechnung Nummer 4711"})
+        InMainWindow(Sub(u, main) ArchiveFiles(u, main, {scan}))
+        Assert.Matches("RECHNUNG NUMMER 4711", Encoding.UTF8.GetString(CType(store.Query("SELECT Inhalt FROM Archiv").Rows(0)(0), Byte())))
+    End Sub
+
 End Class

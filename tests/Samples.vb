@@ -37,4 +37,34 @@ Public Module Samples
         Return {".txt", ".xml", ".html", ".rtf", ".docx", ".doc", ".xlsx", ".xls"}.Select(file).ToArray()
     End Function
 
+    ''' <summary>
+    ''' A PDF of one page for each text: with a text layer, or scanned, as an image only; a turned
+    ''' scan lies on its side, to be read after a quarter turn clockwise.
+    ''' </summary>
+    Public Sub WritePdf(file As String, scanned As Boolean, ParamArray pages As String())
+        WritePdf(file, scanned, False, pages)
+    End Sub
+
+    Public Sub WritePdf(file As String, scanned As Boolean, turned As Boolean, pages As String())
+        Dim builder As New UglyToad.PdfPig.Writer.PdfDocumentBuilder
+        Dim font = builder.AddStandard14Font(UglyToad.PdfPig.Fonts.Standard14Fonts.Standard14Font.Helvetica)
+        For Each line In pages
+            Dim page = builder.AddPage(UglyToad.PdfPig.Content.PageSize.A4)
+            If Not scanned Then
+                page.AddText(line, 14, New UglyToad.PdfPig.Core.PdfPoint(50, 750), font)
+                Continue For
+            End If
+            Using image As New Drawing.Bitmap(1600, 200), png As New MemoryStream
+                Using canvas = Drawing.Graphics.FromImage(image)
+                    canvas.Clear(Drawing.Color.White)
+                    canvas.DrawString(line, New Drawing.Font("DejaVu Sans", 40), Drawing.Brushes.Black, 20, 50)
+                End Using
+                If turned Then image.RotateFlip(Drawing.RotateFlipType.Rotate270FlipNone)
+                image.Save(png, Drawing.Imaging.ImageFormat.Png)
+                page.AddPng(png.ToArray(), If(turned, New UglyToad.PdfPig.Core.PdfRectangle(30, 100, 97, 635), New UglyToad.PdfPig.Core.PdfRectangle(30, 650, 565, 717)))
+            End Using
+        Next
+        IO.File.WriteAllBytes(file, builder.Build())
+    End Sub
+
 End Module
