@@ -230,7 +230,7 @@ Partial Public Class Form1
 
                     ElseIf Strings.InStr(elem, ".doc") > 0 Or Strings.InStr(elem, ".DOC") > 0 Or
                             Strings.InStr(elem, ".docx") > 0 Or Strings.InStr(elem, ".DOCX") > 0 Then
-                        Dim docxDocument As Telerik.Windows.Documents.Flow.Model.RadFlowDocument = docxFormatProvider.Import(File.ReadAllBytes(elem))
+                        Dim docxDocument As Telerik.Windows.Documents.Flow.Model.RadFlowDocument = If(UCase(elem).EndsWith(".DOC"), New DocFormatProvider().Import(File.ReadAllBytes(elem)), docxFormatProvider.Import(File.ReadAllBytes(elem)))
                         Dim editor As New Telerik.Windows.Documents.Flow.Model.Editing.RadFlowDocumentEditor(docxDocument)
                         ' The whole entered text is searched as one phrase here. The spreadsheet
                         ' and XML branches instead match any single term.

@@ -92,6 +92,10 @@ End Namespace
 Namespace Telerik.Windows.Documents.Flow.FormatProviders.Doc
 
     Public Class DocFormatProvider
+        Public Function Import(input As Byte()) As RadFlowDocument
+            Return Import(New MemoryStream(input))
+        End Function
+
         ''' <summary>Reads a Word 97-2003 document's text with Debian's catdoc.</summary>
         Public Function Import(input As Stream) As RadFlowDocument
             Dim file = Path.GetTempFileName()

@@ -6,11 +6,11 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs a scenario on a UI thread of its own, as the program's start does, and answers the
-''' windows it opens the way a user would: each expected window gets its step when it shows, in
-''' the order given, and every message box is read and closed.
+''' windows it opens the way a user would: each expected window gets its step when it is in front,
+''' in the order given, and every message box is read and closed.
 ''' </summary>
 Public Class Ui
-    Private ReadOnly steps As New List(Of Tuple(Of Type, Action(Of Form)))
+    Private ReadOnly steps As New List(Of Tuple(Of Type, Func(Of Form, Boolean), Action(Of Form)))
     Private failure As Exception
 
     ''' <summary>The texts of the message boxes shown, in order.</summary>
@@ -31,19 +31,33 @@ Public Class Ui
         Next
     End Sub
 
-    ''' <summary>When a window of type T shows, runs act on it.</summary>
-    Public Sub [When](Of T As Form)(act As Action(Of T))
-        steps.Add(Tuple.Create(GetType(T), New Action(Of Form)(Sub(f) act(CType(f, T)))))
+    ''' <summary>When a window of type T is in front (and ready, if asked), runs act on it.</summary>
+    Public Sub [When](Of T As Form)(act As Action(Of T), Optional ready As Func(Of T, Boolean) = Nothing)
+        steps.Add(Tuple.Create(GetType(T), New Func(Of Form, Boolean)(Function(f) ready Is Nothing OrElse ready(CType(f, T))), New Action(Of Form)(Sub(f) act(CType(f, T)))))
     End Sub
 
     ''' <summary>When a file dialog shows, types the files' full names and presses its Open button.</summary>
     Public Sub WhenFileDialog(ParamArray files As String())
-        steps.Add(Tuple.Create(GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic), New Action(Of Form)(
+        WhenDialog(Sub(dialog As FileDialog, field As Func(Of String, Object))
+                       CType(field("fileNameComboBox"), ComboBox).Text = If(files.Length = 1, files(0), String.Join(" ", files.Select(Function(n) """" & n & """")))
+                       CType(field("openSaveButton"), Button).PerformClick()
+                   End Sub)
+    End Sub
+
+    ''' <summary>When a folder dialog shows, chooses the folder and presses its OK button.</summary>
+    Public Sub WhenFolderDialog(folder As String)
+        WhenDialog(Sub(dialog As FolderBrowserDialog, field As Func(Of String, Object))
+                       GetType(FolderBrowserDialog).GetField("selectedPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(dialog, folder)
+                       CType(field("okButton"), Button).PerformClick()
+                   End Sub)
+    End Sub
+
+    ''' <summary>When one of Mono's common dialogs shows, runs act on the dialog and its private fields.</summary>
+    Private Sub WhenDialog(Of T As CommonDialog)(act As Action(Of T, Func(Of String, Object)))
+        steps.Add(Tuple.Create(GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic), New Func(Of Form, Boolean)(Function(f) True), New Action(Of Form)(
             Sub(f)
-                Dim dialog = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                Dim field = Function(name As String) dialog.GetType().BaseType.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
-                CType(field("fileNameComboBox"), ComboBox).Text = If(files.Length = 1, files(0), String.Join(" ", files.Select(Function(n) """" & n & """")))
-                CType(field("openSaveButton"), Button).PerformClick()
+                Dim dialog = CType(f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), T)
+                act(dialog, Function(name) GetType(T).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog))
             End Sub)))
     End Sub
 
@@ -55,7 +69,7 @@ Public Class Ui
         Return folder
     End Function
 
-    Public Shared Function Run(scenario As Action(Of Ui), Optional seconds As Integer = 60) As Ui
+    Public Shared Function Run(scenario As Action(Of Ui), Optional seconds As Integer = 90) As Ui
         Dim ui As New Ui
         Dim thread As New Thread(
             Sub()
@@ -94,8 +108,8 @@ Public Class Ui
         If f.GetType().Name = "MessageBoxForm" Then
             Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
             f.DialogResult = MessageAnswer
-        ElseIf steps.Count > 0 AndAlso steps(0).Item1.IsInstanceOfType(f) Then
-            Dim act = steps(0).Item2
+        ElseIf steps.Count > 0 AndAlso steps(0).Item1.IsInstanceOfType(f) AndAlso steps(0).Item2(f) Then
+            Dim act = steps(0).Item3
             steps.RemoveAt(0)
             f.BeginInvoke(New MethodInvoker(
                 Sub()
