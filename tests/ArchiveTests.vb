@@ -111,7 +111,7 @@ Public Class ArchiveTests
                          listed = Archive.Column(main.RadGridView3, "Dateiname")
                          count = main.RadLabel4.Text
                      End Sub)
-        Assert.EndsWith("tmp/brief.xml", File.ReadAllText(viewer & ".log").Trim())
+        Assert.EndsWith("tmp/brief.xml", Archive.Shown(viewer))
         Assert.Equal("<?xml version=""1.0""?><Rechnung><Text>Rechnung</Text></Rechnung>", File.ReadAllText(Path.Combine(store.Settings, "Doc2Archiv", "tmp", "brief.xml")))
         Assert.Equal("1 1", store.Scalar("SELECT CONCAT((SELECT COUNT(*) FROM Archiv), ' ', (SELECT COUNT(*) FROM Dokumente))"))
         Assert.Equal("1 archivierte Datei(en)", count)

@@ -103,7 +103,7 @@ Public Class FolderSearchTests
                    End Using
                End Sub)
         Assert.Equal("brief.pdf" & Environment.NewLine & "2 Seite(n)", shown)
-        Assert.Equal(Path.Combine(store.ScanFolder, "brief.xml"), File.ReadAllText(viewer & ".log").Trim())
+        Assert.Equal(Path.Combine(store.ScanFolder, "brief.xml"), Archive.Shown(viewer))
     End Sub
 
 End Class
