@@ -86,9 +86,7 @@ Public Class LoginTests
         Ui.FreshSettings()
         Using program = Process.Start(New ProcessStartInfo("mono", "Doc2Archiv.exe") With {.UseShellExecute = False})
             Try
-                Dim window = Archive.Xdotool("search --sync --onlyvisible --name ^Anmeldung$").Trim()
-                Threading.Thread.Sleep(1000)
-                Archive.Xdotool($"mousemove --window {window} 430 372 click 1")
+                Archive.Click("^Anmeldung$", 430, 372)
                 Assert.True(program.WaitForExit(20000), "Das Programm läuft nach ""Beenden"" weiter.")
             Finally
                 If Not program.HasExited Then program.Kill()
