@@ -139,12 +139,6 @@ Namespace Telerik.WinControls.UI
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return grid.BaseColumns.Count
-            End Get
-        End Property
-
         Public Sub Add(column As GridViewColumn)
             grid.BaseColumns.Add(column)
         End Sub

@@ -15,19 +15,16 @@ Namespace Telerik.WinControls.UI
 
         Public ReadOnly Property RootElement As New RootRadElement
         Public ReadOnly Property RotationAngle As RotationAngle
-        Public ReadOnly Property DocumentPath As String
 
         Public Sub LoadDocument(path As String)
             Using document As New BitMiracle.Docotic.Pdf.PdfDocument(path)
                 Text = IO.Path.GetFileName(path) & Environment.NewLine & document.PageCount & " Seite(n)"
             End Using
-            _DocumentPath = path
             _RotationAngle = RotationAngle.Degrees0
         End Sub
 
         Public Sub UnloadDocument()
             Text = ""
-            _DocumentPath = Nothing
         End Sub
 
         Public Sub Rotate(angle As RotationAngle)

@@ -343,7 +343,6 @@ Namespace Telerik.WinControls.UI
         Public Property Text As String
         Public Property Value As Object
         Public Property Selected As Boolean
-        Public Property DataBoundItem As Object
 
         Public Overrides Function ToString() As String
             Return Text
@@ -362,12 +361,6 @@ Namespace Telerik.WinControls.UI
             Me.owner = owner
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return owner.BaseItems.Count
-            End Get
-        End Property
-
         Default Public ReadOnly Property Item(index As Integer) As RadListDataItem
             Get
                 Return owner.ToItem(owner.BaseItems(index))
@@ -377,10 +370,6 @@ Namespace Telerik.WinControls.UI
         Public Sub Add(item As RadListDataItem)
             owner.BaseItems.Add(item)
             If item.Selected Then owner.SelectedItem = item
-        End Sub
-
-        Public Sub Clear()
-            owner.BaseItems.Clear()
         End Sub
     End Class
 
@@ -418,7 +407,7 @@ Namespace Telerik.WinControls.UI
         ''' <summary>An entry as a list item; an entry of a data source is wrapped with its text and value.</summary>
         Friend Function ToItem(entry As Object) As RadListDataItem
             If entry Is Nothing OrElse TypeOf entry Is RadListDataItem Then Return entry
-            Return New RadListDataItem(GetItemText(entry)) With {.Value = FilterItemOnProperty(entry, ValueMember), .DataBoundItem = entry}
+            Return New RadListDataItem(GetItemText(entry)) With {.Value = FilterItemOnProperty(entry, ValueMember)}
         End Function
 
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)

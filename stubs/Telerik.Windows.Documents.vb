@@ -37,7 +37,7 @@ Namespace Telerik.Windows.Documents.Flow.Model.Editing
             If text <> "" Then
                 Dim position = document.Text.IndexOf(text, StringComparison.CurrentCultureIgnoreCase)
                 While position >= 0
-                    results.Add(New TextSearch.FindResult(position))
+                    results.Add(New TextSearch.FindResult)
                     position = document.Text.IndexOf(text, position + text.Length, StringComparison.CurrentCultureIgnoreCase)
                 End While
             End If
@@ -50,11 +50,6 @@ End Namespace
 Namespace Telerik.Windows.Documents.Flow.TextSearch
 
     Public Class FindResult
-        Friend Sub New(position As Integer)
-            Me.Position = position
-        End Sub
-
-        Friend ReadOnly Property Position As Integer
     End Class
 
 End Namespace
@@ -197,13 +192,6 @@ Namespace Telerik.Windows.Documents.Spreadsheet.Model
     End Class
 
     Public Class FindResult
-        Friend Sub New(worksheet As Worksheet, cell As CellIndex)
-            Me.Worksheet = worksheet
-            Me.Cell = cell
-        End Sub
-
-        Friend ReadOnly Property Worksheet As Worksheet
-        Friend ReadOnly Property Cell As CellIndex
     End Class
 
     Public NotInheritable Class CellPropertyDefinitions
@@ -230,13 +218,7 @@ Namespace Telerik.Windows.Documents.Spreadsheet.Model
         Public ReadOnly Property ToIndex As CellIndex
     End Class
 
-    ''' <summary>A cell's number format, e.g. "dd.MM.yyyy" or "General".</summary>
     Public Class CellValueFormat
-        Friend Sub New(formatString As String)
-            Me.FormatString = formatString
-        End Sub
-
-        Friend ReadOnly Property FormatString As String
     End Class
 
     Public Interface ICellValue
@@ -305,9 +287,9 @@ Namespace Telerik.Windows.Documents.Spreadsheet.Model
 
         Default Public ReadOnly Property Item(rowIndex As Integer, columnIndex As Integer) As CellSelection
             Get
-                Dim cell As Tuple(Of ICellValue, CellValueFormat) = Nothing
-                If sheet.Values.TryGetValue(Tuple.Create(rowIndex, columnIndex), cell) Then Return New CellSelection(cell.Item1, cell.Item2)
-                Return New CellSelection(New CellValue(CellValueType.Empty, "", ""), New CellValueFormat("General"))
+                Dim value As ICellValue = Nothing
+                If Not sheet.Values.TryGetValue(Tuple.Create(rowIndex, columnIndex), value) Then value = New CellValue(CellValueType.Empty, "", "")
+                Return New CellSelection(value, New CellValueFormat)
             End Get
         End Property
     End Class
@@ -318,7 +300,7 @@ Namespace Telerik.Windows.Documents.Spreadsheet.Model
         End Sub
 
         Public ReadOnly Property Cells As Cells
-        Friend ReadOnly Property Values As New SortedDictionary(Of Tuple(Of Integer, Integer), Tuple(Of ICellValue, CellValueFormat))
+        Friend ReadOnly Property Values As New SortedDictionary(Of Tuple(Of Integer, Integer), ICellValue)
 
         ''' <summary>The range from the first to the last row and column that hold a value.</summary>
         Public Function GetUsedCellRange(propertyDefinitions As IEnumerable(Of PropertySystem.IPropertyDefinition)) As CellRange
@@ -341,11 +323,9 @@ Namespace Telerik.Windows.Documents.Spreadsheet.Model
             If String.IsNullOrEmpty(options.FindWhat) Then Return results
             Dim comparison = If(options.MatchCase, StringComparison.CurrentCulture, StringComparison.CurrentCultureIgnoreCase)
             For Each sheet In If(options.FindWithin = FindWithin.Workbook, Worksheets, Worksheets.Take(1))
-                Dim cells = sheet.Values.AsEnumerable()
-                If options.FindBy = FindBy.Columns Then cells = cells.OrderBy(Function(c) c.Key.Item2).ThenBy(Function(c) c.Key.Item1)
-                For Each cell In cells
-                    Dim content = If(options.FindIn = FindInContentType.Values, cell.Value.Item1.GetResultValueAsString(cell.Value.Item2), cell.Value.Item1.RawValue)
-                    If content.IndexOf(options.FindWhat, comparison) >= 0 Then results.Add(New FindResult(sheet, New CellIndex(cell.Key.Item1, cell.Key.Item2)))
+                For Each cell In sheet.Values
+                    Dim content = If(options.FindIn = FindInContentType.Values, cell.Value.GetResultValueAsString(Nothing), cell.Value.RawValue)
+                    If content.IndexOf(options.FindWhat, comparison) >= 0 Then results.Add(New FindResult)
                 Next
             Next
             Return results
@@ -359,7 +339,7 @@ Namespace Telerik.Windows.Documents.Spreadsheet.Model
                 For Each row As NPOI.SS.UserModel.IRow In book.GetSheetAt(i)
                     For Each cell In row.Cells
                         Dim value = ValueOf(cell, cell.CellType)
-                        If value.ValueType <> CellValueType.Empty Then sheet.Values(Tuple.Create(cell.RowIndex, cell.ColumnIndex)) = Tuple.Create(value, New CellValueFormat(cell.CellStyle.GetDataFormatString()))
+                        If value.ValueType <> CellValueType.Empty Then sheet.Values(Tuple.Create(cell.RowIndex, cell.ColumnIndex)) = value
                     Next
                 Next
                 workbook.Worksheets.Add(sheet)
