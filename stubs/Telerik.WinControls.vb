@@ -74,16 +74,12 @@ Namespace Telerik.WinControls
         Inherits Component
     End Class
 
-    ''' <summary>Keeps the theme package and name it is given.</summary>
+    ''' <summary>Keeps the theme name it is given; a package file is taken when it exists.</summary>
     Public NotInheritable Class ThemeResolutionService
-        Private Shared ReadOnly packages As New List(Of String)
-
         Public Shared Property ApplicationThemeName As String
 
         Public Shared Function LoadPackageFile(path As String) As Boolean
-            If Not IO.File.Exists(path) Then Return False
-            If Not packages.Contains(path) Then packages.Add(path)
-            Return True
+            Return IO.File.Exists(path)
         End Function
     End Class
 

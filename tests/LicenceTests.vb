@@ -25,9 +25,7 @@ Public Class LicenceTests
 
     ''' <summary>Waits for the window whose title fits the pattern and answers it with the keys.</summary>
     Private Shared Sub Answer(title As String, keys As String)
-        Dim window = Archive.Xdotool($"search --sync --onlyvisible --name ""{title}""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).FirstOrDefault()
-        Assert.True(window IsNot Nothing, "Kein Fenster """ & title & """")
-        Archive.Xdotool($"windowfocus --sync {window}")
+        Archive.Xdotool($"windowfocus --sync {Archive.Window(title)}")
         Archive.Xdotool("key " & keys)
     End Sub
 
