@@ -845,9 +845,9 @@ Partial Class Form1
         '
         Me.RadLabel16.AutoSize = False
         Me.RadLabel16.ForeColor = System.Drawing.Color.Black
-        Me.RadLabel16.Location = New System.Drawing.Point(850, 138)
+        Me.RadLabel16.Location = New System.Drawing.Point(1045, 138)
         Me.RadLabel16.Name = "RadLabel16"
-        Me.RadLabel16.Size = New System.Drawing.Size(300, 24)
+        Me.RadLabel16.Size = New System.Drawing.Size(210, 24)
         Me.RadLabel16.TabIndex = 55
         Me.RadLabel16.TabStop = False
         Me.RadLabel16.Text = ""

@@ -50,7 +50,7 @@ Namespace BitMiracle.Docotic.Pdf
         Public Property Rotation As PdfRotation
 
         Public Function GetText() As String
-            Return document.Content.GetPage(number).Text
+            Return UglyToad.PdfPig.DocumentLayoutAnalysis.TextExtractor.ContentOrderTextExtractor.GetText(document.Content.GetPage(number))
         End Function
 
         ''' <summary>Draws the page into a PNG file.</summary>

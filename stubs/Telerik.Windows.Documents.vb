@@ -6,6 +6,7 @@
 Imports System.Collections.ObjectModel
 Imports System.Globalization
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports Telerik.Windows.Documents.Flow.Model
 Imports Telerik.Windows.Documents.Spreadsheet.FormatProviders
 
@@ -31,15 +32,15 @@ Namespace Telerik.Windows.Documents.Flow.Model.Editing
             Me.document = document
         End Sub
 
-        ''' <summary>Every place of the text in the document, ignoring case.</summary>
-        Public Function FindAll(text As String) As ReadOnlyCollection(Of TextSearch.FindResult)
+        ''' <summary>Every place of the text in the document; as a whole word only where no letter or digit adjoins it.</summary>
+        Public Function FindAll(text As String, Optional matchCase As Boolean = True, Optional matchWholeWord As Boolean = False) As ReadOnlyCollection(Of TextSearch.FindResult)
             Dim results As New List(Of TextSearch.FindResult)
             If text <> "" Then
-                Dim position = document.Text.IndexOf(text, StringComparison.CurrentCultureIgnoreCase)
-                While position >= 0
+                Dim pattern = Regex.Escape(text)
+                If matchWholeWord Then pattern = "(?<![\p{L}\p{N}])" & pattern & "(?![\p{L}\p{N}])"
+                For Each found As Match In Regex.Matches(document.Text, pattern, If(matchCase, RegexOptions.None, RegexOptions.IgnoreCase))
                     results.Add(New TextSearch.FindResult)
-                    position = document.Text.IndexOf(text, position + text.Length, StringComparison.CurrentCultureIgnoreCase)
-                End While
+                Next
             End If
             Return results.AsReadOnly()
         End Function

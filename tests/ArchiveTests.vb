@@ -184,12 +184,12 @@ Public Class ArchiveTests
         Dim store = Archive.Create()
         Dim text = Path.Combine(store.ScanFolder, "brief.pdf")
         Dim scan = Path.Combine(store.ScanFolder, "scan.pdf")
-        Samples.WritePdf(text, False, "Rechnung Nummer 4711")
+        Samples.WritePdf(text, False, "Rechnung Nummer 4711" & vbLf & "Zitronenfalter")
         Samples.WritePdf(scan, True, "Mahnung für Müller", "Zweite Seite")
         InMainWindow(Sub(u, main) ArchiveFiles(u, main, {text, scan}))
         Dim rows = store.Query("SELECT Dateiname, Inhalt FROM Archiv ORDER BY id").Rows.Cast(Of DataRow).ToList()
         Assert.Equal({"brief.pdf", "scan.pdf"}, rows.Select(Function(r) r(0).ToString()))
-        Assert.Equal("RECHNUNG NUMMER 4711", Encoding.UTF8.GetString(CType(rows(0)(1), Byte())))
+        Assert.Matches("^RECHNUNG NUMMER 4711\s+ZITRONENFALTER$", Encoding.UTF8.GetString(CType(rows(0)(1), Byte())))
         Assert.Matches("^ *MAHNUNG FÜR MÜLLER *ZWEITE SEITE *$", Encoding.UTF8.GetString(CType(rows(1)(1), Byte())))
     End Sub
 

@@ -46,24 +46,34 @@ Public Class FolderSearchTests
         Samples.WritePdf(Path.Combine(folder, "alt", "scan.pdf"), True, "Leer", "Mahnung Nummer 99")
         Samples.WritePdf(Path.Combine(folder, "alt", "notiz.pdf"), False, "Notiz zur Sitzung")
         File.WriteAllText(Path.Combine(folder, "kaputt.xls"), "keine Tabelle")
+        File.WriteAllText(Path.Combine(folder, "kaputt.xlsx"), "keine Tabelle")
         Dim found As String() = Nothing
         Dim labels As String() = Nothing
+        Dim countsReadable As Boolean
         InFolderSearch(Sub(u, main)
                            found = Search(main, folder, "Nummer")
                            labels = {main.RadLabel11.Text, main.RadLabel16.Text, main.RadLabel17.Text}
+                           countsReadable = main.RadLabel16.Visible AndAlso Not main.RadLabel16.Bounds.IntersectsWith(main.RadLabel11.Bounds) AndAlso
+                               main.RadPageViewPage3.ClientRectangle.Contains(main.RadLabel16.Bounds)
                        End Sub)
         Assert.Equal({"alt/scan.pdf", "brief.doc", "brief.docx", "brief.html", "brief.pdf", "brief.rtf", "brief.txt", "brief.xls", "brief.xlsx", "brief.xml"}, found)
-        Assert.Equal({"20 Datei(en) von 20 verarbeitet", "(1 Excel-Dateifehler)", "Suchergebnis im Ordner - 10 Datei(en)"}, labels)
+        Assert.Equal({"21 Datei(en) von 21 verarbeitet", "(2 Excel-Dateifehler)", "Suchergebnis im Ordner - 10 Datei(en)"}, labels)
+        Assert.True(countsReadable)
     End Sub
 
     <Fact>
-    Public Sub Search_TakesTheTermsOneByOneInPdfXmlAndSpreadsheets_ButAsOnePhraseInTexts()
+    Public Sub Search_TakesTheTermsOneByOneAndIgnoresCaseInPdfXmlAndSpreadsheets_ButAsOnePhraseWithItsCaseInTexts()
         Dim folder = Ui.FreshSettings()
         Samples.Write(folder, "notiz", "Notiz zur Sitzung")
         Samples.WritePdf(Path.Combine(folder, "mahnung.pdf"), False, "Mahnung")
         Dim found As String() = Nothing
-        InFolderSearch(Sub(u, main) found = Search(main, folder, "Mahnung Sitzung"))
+        Dim foundLowerCase As String() = Nothing
+        InFolderSearch(Sub(u, main)
+                           found = Search(main, folder, "Mahnung Sitzung")
+                           foundLowerCase = Search(main, folder, "sitzung")
+                       End Sub)
         Assert.Equal({"mahnung.pdf", "notiz.xls", "notiz.xlsx", "notiz.xml"}, found)
+        Assert.Equal({"notiz.xls", "notiz.xlsx", "notiz.xml"}, foundLowerCase)
     End Sub
 
     <Fact>

@@ -38,8 +38,8 @@ Public Module Samples
     End Function
 
     ''' <summary>
-    ''' A PDF of one page for each text: with a text layer, or scanned, as an image only; a turned
-    ''' scan lies on its side, to be read after a quarter turn clockwise.
+    ''' A PDF of one page for each text: with a text layer, a line for each line feed, or scanned,
+    ''' as an image only; a turned scan lies on its side, to be read after a quarter turn clockwise.
     ''' </summary>
     Public Sub WritePdf(file As String, scanned As Boolean, ParamArray pages As String())
         WritePdf(file, scanned, False, pages)
@@ -51,7 +51,10 @@ Public Module Samples
         For Each line In pages
             Dim page = builder.AddPage(UglyToad.PdfPig.Content.PageSize.A4)
             If Not scanned Then
-                page.AddText(line, 14, New UglyToad.PdfPig.Core.PdfPoint(50, 750), font)
+                Dim rows = line.Split(ControlChars.Lf)
+                For i = 0 To rows.Length - 1
+                    page.AddText(rows(i), 14, New UglyToad.PdfPig.Core.PdfPoint(50, 750 - 20 * i), font)
+                Next
                 Continue For
             End If
             Using image As New Drawing.Bitmap(1600, 200), png As New MemoryStream
