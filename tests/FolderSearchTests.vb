@@ -79,7 +79,7 @@ Public Class FolderSearchTests
     <Fact>
     Public Sub Stop_EndsTheWalkWithoutAList()
         Dim folder = Ui.FreshSettings()
-        For i = 1 To 40
+        For i = 1 To 400
             File.WriteAllText(Path.Combine(folder, $"brief{i}.txt"), "Rechnung")
         Next
         Dim labels As String() = Nothing
@@ -88,7 +88,7 @@ Public Class FolderSearchTests
                            Search(main, folder, "Rechnung")
                            labels = {main.RadLabel11.Text, main.RadLabel17.Text}
                        End Sub)
-        Assert.NotEqual("40 Datei(en) von 40 verarbeitet", labels(0))
+        Assert.NotEqual("400 Datei(en) von 400 verarbeitet", labels(0))
         Assert.Equal("Suchergebnis im Ordner - 0 Datei(en)", labels(1))
     End Sub
 
