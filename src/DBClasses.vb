@@ -12,6 +12,8 @@ Public Class DBClasses
     Dim strSQL As String
 
     Dim AppIniFile As String
+    ' The tmp folder is emptied once per program start, on the first settings access.
+    Shared tmpGeleert As Boolean
 
 
     Sub Load_Datagrid(ByVal strSQL As String, ByRef DataGridView1 As System.Windows.Forms.DataGridView, ByRef dataTable1 As DataTable, ByRef dtSet As DataSet, ByRef oleConn1 As SqlConnection, ByRef dtCmd As SqlDataAdapter, ByRef DS_Counttext As String, cbldr As SqlCommandBuilder, ByRef bSource As BindingSource)
@@ -260,7 +262,8 @@ Public Class DBClasses
         Dim Mess As String
         Update_Datagrid = ""
 
-        UpdSet = dtSet.GetChanges
+        UpdSet = dtSet.GetChanges(DataRowState.Modified)
+        If UpdSet Is Nothing Then Exit Function
         UpdTab = UpdSet.Tables(0)
         If UpdTab.Rows.Count >= 1 Then
             Dim key As String = ""
@@ -277,8 +280,7 @@ Public Class DBClasses
                         Mess = UpdTab.Rows(i - 1)(UpdCol.ColumnName)
                     End If
                     If j = 0 Then
-                        Mess = BuildSQLValue(UpdTab.Columns(UpdCol.ColumnName), Mess, False, "")
-                        key = Mess
+                        key = BuildSQLValue(UpdTab.Columns(UpdCol.ColumnName), Mess, False, "")
                         keyneu = UpdCol.ColumnName
                     End If
                     Mess = BuildSQLValue(UpdTab.Columns(UpdCol.ColumnName), Mess, False, "")
@@ -291,7 +293,7 @@ Public Class DBClasses
                 strSQL = Mid(strSQL, 1, Len(strSQL) - 1)
 
                 strSQL = strSQL & " WHERE [" & keyneu & "] = " & key
-                Update_Datagrid = ExecSQLSQL(strSQL)
+                Update_Datagrid = Update_Datagrid & ExecSQLSQL(strSQL)
             Next i
         End If
         UpdSet = Nothing
@@ -658,7 +660,7 @@ Public Class DBClasses
         If Double.TryParse(strTest, NumberStyles.Float, CultureInfo.InvariantCulture, dblTest) AndAlso Not Double.IsNaN(dblTest) AndAlso Not Double.IsInfinity(dblTest) Then
             Return strTest
         End If
-        Return CheckString(Replace(strIN, "\", "\\"))
+        Return CheckString(If(LoginForm1.DBtyp = "MSSQL", strIN, Replace(strIN, "\", "\\")))
     End Function
 
 
@@ -752,7 +754,7 @@ Public Class DBClasses
 
                         End If
                         If TypeOf c Is System.Windows.Forms.CheckBox Or TypeOf c Is Telerik.WinControls.UI.RadCheckBox Then
-                            Dim chkBox As Telerik.WinControls.UI.RadCheckBox
+                            Dim chkBox As Object
                             chkBox = c
                             If chkBox.Checked Then
                                 value = "1"
@@ -848,7 +850,7 @@ Public Class DBClasses
                 End If
             End If
             If TypeOf c Is System.Windows.Forms.CheckBox Or TypeOf c Is Telerik.WinControls.UI.RadCheckBox Then
-                Dim chkBox As Telerik.WinControls.UI.RadCheckBox
+                Dim chkBox As Object
                 chkBox = c
                 If chkBox.Checked Then
                     value = "1"
@@ -913,9 +915,9 @@ Public Class DBClasses
             For i = 0 To DataGridView1.Rows.Count - 1
                 If Not IsDBNull(DataGridView1.Rows(i).Cells(Feldname).Value) Then
                     If DataGridView1.Rows(i).Cells(Feldname_Minus).Value <> Feldname_Minuswert Then
-                        If IsDBNull(DataGridView1.Rows(i).Cells(Menge_Feldname).Value) Then DataGridView1.Rows(i).Cells(Menge_Feldname).Value = "0"
+                        If Menge_Feldname <> "" AndAlso IsDBNull(DataGridView1.Rows(i).Cells(Menge_Feldname).Value) Then DataGridView1.Rows(i).Cells(Menge_Feldname).Value = "0"
                         If Menge_Feldname = "" Then
-                            s = s + (DataGridView1.Rows(i).Cells(Menge_Feldname).Value * DataGridView1.Rows(i).Cells(Feldname).Value)
+                            s = s + DataGridView1.Rows(i).Cells(Feldname).Value
                         End If
                         If Not Menge_Feldname = "" Then
                             s = s + (DataGridView1.Rows(i).Cells(Menge_Feldname).Value * DataGridView1.Rows(i).Cells(Feldname).Value)
@@ -944,9 +946,9 @@ Public Class DBClasses
                 If Not IsDBNull(DataGridView1.Rows(i).Cells(Feldname).Value) Then
 
                     If DataGridView1.Rows(i).Cells(Feldname_Minus).Value <> Feldname_Minuswert Then
-                        If IsDBNull(DataGridView1.Rows(i).Cells(Menge_Feldname).Value) Then DataGridView1.Rows(i).Cells(Menge_Feldname).Value = "0"
+                        If Menge_Feldname <> "" AndAlso IsDBNull(DataGridView1.Rows(i).Cells(Menge_Feldname).Value) Then DataGridView1.Rows(i).Cells(Menge_Feldname).Value = "0"
                         If Menge_Feldname = "" Then
-                            s = s + (DataGridView1.Rows(i).Cells(Menge_Feldname).Value * DataGridView1.Rows(i).Cells(Feldname).Value)
+                            s = s + DataGridView1.Rows(i).Cells(Feldname).Value
                         End If
                         If Not Menge_Feldname = "" Then
                             s = s + (DataGridView1.Rows(i).Cells(Menge_Feldname).Value * DataGridView1.Rows(i).Cells(Feldname).Value)
@@ -1004,7 +1006,7 @@ Public Class DBClasses
                     If Not IsDBNull(AddedRows2(j).Item(Rows("ColumnName"))) Then
                         Feldinhalt = AddedRows2(j).Item(Rows("ColumnName"))
                     Else
-                        For i = 0 To defaultdata.Length / 2 - 1
+                        For i = 0 To defaultdata.GetUpperBound(0)
                             If Rows("ColumnName") = defaultdata(i, 0) Then
                                 Feldinhalt = defaultdata(i, 1)
                                 DefaultValue = defaultdata(i, 2)
@@ -1028,7 +1030,7 @@ Public Class DBClasses
                 strSQL = Trim(strSQL)
                 strSQL = Mid(strSQL, 1, Len(strSQL) - 1)
                 strSQL = strSQL & ")"
-                Mess2 = ExecSQLSQL(strSQL)
+                Mess2 = Mess2 & ExecSQLSQL(strSQL)
 
             Next j
         End If
@@ -1063,7 +1065,7 @@ Public Class DBClasses
                 strSQL = Trim(strSQL)
                 strSQL = Mid(strSQL, 1, Len(strSQL) - 1)
                 strSQL = strSQL & " WHERE [" & Mess2a & "] = " & Klause1
-                Mess4 = ExecSQLSQL(strSQL)
+                Mess4 = Mess4 & ExecSQLSQL(strSQL)
             Next j
         End If
 
@@ -1082,7 +1084,7 @@ Public Class DBClasses
                         strSQL = strSQL & " AND [" & Abfrage_Datafield & "] = " & NumericSQLValue(Abfrage_Nr.Text) & ""
                     End If
                 End If
-                Mess3 = ExecSQLSQL(strSQL)
+                Mess3 = Mess3 & ExecSQLSQL(strSQL)
             Next
         End If
         If Not Mess2 = "" Or Not Mess4 = "" Or Not Mess3 = "" Then UID_DataGridView = "INSERT-Fehler: " & Mess2 & "; UPDATE-Fehler:" & Mess4 & "; DELETE_Fehler:" & Mess3
@@ -1125,7 +1127,7 @@ Public Class DBClasses
                     If Not IsDBNull(AddedRows2(j).Item(Rows("ColumnName"))) Then
                         Feldinhalt = AddedRows2(j).Item(Rows("ColumnName"))
                     Else
-                        For i = 0 To defaultdata.Length / 2 - 1
+                        For i = 0 To defaultdata.GetUpperBound(0)
                             If Rows("ColumnName") = defaultdata(i, 0) Then
                                 Feldinhalt = defaultdata(i, 1)
                                 DefaultValue = defaultdata(i, 2)
@@ -1149,7 +1151,7 @@ Public Class DBClasses
                 strSQL = Trim(strSQL)
                 strSQL = Mid(strSQL, 1, Len(strSQL) - 1)
                 strSQL = strSQL & ")"
-                Mess2 = ExecSQLSQL(strSQL)
+                Mess2 = Mess2 & ExecSQLSQL(strSQL)
                 If Not Mess2 = "" Then GoTo endXX
             Next j
         End If
@@ -1185,7 +1187,7 @@ Public Class DBClasses
                 strSQL = Trim(strSQL)
                 strSQL = Mid(strSQL, 1, Len(strSQL) - 1)
                 strSQL = strSQL & " WHERE [" & Mess2a & "] = " & Klause1
-                Mess4 = ExecSQLSQL(strSQL)
+                Mess4 = Mess4 & ExecSQLSQL(strSQL)
                 If Not Mess4 = "" Then GoTo endXX
             Next j
         End If
@@ -1205,7 +1207,7 @@ Public Class DBClasses
                         strSQL = strSQL & " AND [" & Abfrage_Datafield & "] = " & NumericSQLValue(Abfrage_Nr.Text) & ""
                     End If
                 End If
-                Mess3 = ExecSQLSQL(strSQL)
+                Mess3 = Mess3 & ExecSQLSQL(strSQL)
                 If Not Mess3 = "" Then GoTo endXX
             Next
         End If
@@ -1251,7 +1253,7 @@ endXX:
                     If Not IsDBNull(AddedRows2(j).Item(Rows("ColumnName"))) Then
                         Feldinhalt = AddedRows2(j).Item(Rows("ColumnName"))
                     Else
-                        For i = 0 To defaultdata.Length / 2 - 1
+                        For i = 0 To defaultdata.GetUpperBound(0)
                             If Rows("ColumnName") = defaultdata(i, 0) Then
                                 Feldinhalt = defaultdata(i, 1)
                                 DefaultValue = defaultdata(i, 2)
@@ -1375,7 +1377,7 @@ endXX:
                     If Not IsDBNull(AddedRows2(j).Item(Rows("ColumnName"))) Then
                         Feldinhalt = AddedRows2(j).Item(Rows("ColumnName"))
                     Else
-                        For i = 0 To defaultdata.Length / 2 - 1
+                        For i = 0 To defaultdata.GetUpperBound(0)
                             If Rows("ColumnName") = defaultdata(i, 0) Then
                                 Feldinhalt = defaultdata(i, 1)
                                 DefaultValue = defaultdata(i, 2)
@@ -1397,7 +1399,7 @@ endXX:
                 strSQL = Trim(strSQL)
                 strSQL = Mid(strSQL, 1, Len(strSQL) - 1)
                 strSQL = strSQL & ")"
-                Mess2 = ExecSQLSQL(strSQL)
+                Mess2 = Mess2 & ExecSQLSQL(strSQL)
                 If Not Mess2 = "" Then GoTo endXX
             Next j
         End If
@@ -1430,7 +1432,7 @@ endXX:
                 strSQL = Trim(strSQL)
                 strSQL = Mid(strSQL, 1, Len(strSQL) - 1)
                 strSQL = strSQL & " WHERE [" & Mess2a & "] = " & Klause1
-                Mess4 = ExecSQLSQL(strSQL)
+                Mess4 = Mess4 & ExecSQLSQL(strSQL)
                 If Not Mess4 = "" Then GoTo endXX
             Next j
         End If
@@ -1450,7 +1452,7 @@ endXX:
                         strSQL = strSQL & " AND [" & Abfrage_Datafield & "] = " & NumericSQLValue(Abfrage_Nr.Text) & ""
                     End If
                 End If
-                Mess3 = ExecSQLSQL(strSQL)
+                Mess3 = Mess3 & ExecSQLSQL(strSQL)
                 If Not Mess3 = "" Then GoTo endXX
             Next
         End If
@@ -1508,7 +1510,6 @@ endXX:
         Try
 
             Dim DS_Counttext As String = ""
-            oleConn.Open()
             Load_Tabledata(strSQLAusdruck, schematab, oleConn, DS_Counttext)
 
 
@@ -1525,7 +1526,6 @@ endXX:
         Mess = ""
         Try
             Dim DS_Counttext As String = ""
-            oleConn.Open()
             Load_Tabledata(strSQLAusdruck, schematab, oleConn, DS_Counttext)
             If DS_Counttext = "1 Datensatz" Then GoTo errex
 
@@ -1686,7 +1686,7 @@ partx:
         Dim Spalten As String = ""
         Dim datarow As String = ""
         Dim Mess As String = ""
-        Dim Hkey As String = "'" & tabname & "|" & UCase(user) & "'"
+        Dim Hkey As String = "'" & Replace(tabname & "|" & UCase(user), "'", "''") & "'"
 
         Spalten = feldread("Tabellenmanager", "LKZ='N' AND Tabelle", Hkey, "Spalten")
         datarow = feldread("Tabellenmanager", "LKZ='N' AND Tabelle", Hkey, "Alias")
@@ -1849,7 +1849,8 @@ partx:
         Try
             If System.IO.Directory.Exists(path) = False Then System.IO.Directory.CreateDirectory(path)
             If System.IO.Directory.Exists(path & "\" & "tmp") = False Then System.IO.Directory.CreateDirectory(path & "\" & "tmp")
-            If System.IO.Directory.Exists(path & "\" & "tmp") = True Then
+            If System.IO.Directory.Exists(path & "\" & "tmp") = True And Not tmpGeleert Then
+                tmpGeleert = True
                 Dim FolderPath As String = path & "\" & "tmp"
                 For Each foundFile As String In System.IO.Directory.GetFiles(FolderPath, "*.*",
                     IO.SearchOption.TopDirectoryOnly)

@@ -51,12 +51,18 @@ Partial Public Class Einstellungen
             Exit Sub
         End If
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+        ' Every new user gets a random initial password of twelve letters, digits, "+" and "/".
+        Dim Zufall(8) As Byte
+        Using Generator As New System.Security.Cryptography.RNGCryptoServiceProvider
+            Generator.GetBytes(Zufall)
+        End Using
+        Dim Initialpasswort As String = Convert.ToBase64String(Zufall)
         Message = ""
         If LoginForm1.DBtyp = "MSSQL" Then
-            strSQL = "INSERT INTO " & Tablename & " (Benutzername,Passwort,Administrator,Mitarbeiter,Gast,LKZ) VALUES ('" & Replace(NewBenutzername, "'", "''") & "','Archiv$" & Trim(DateAndTime.Year(DateAndTime.Now)) & "#',0,0,1,'N')"
+            strSQL = "INSERT INTO " & Tablename & " (Benutzername,Passwort,Administrator,Mitarbeiter,Gast,LKZ) VALUES ('" & Replace(NewBenutzername, "'", "''") & "','" & Initialpasswort & "',0,0,1,'N')"
             Message = oDBClasses.ExecSQLSQL(strSQL)
         Else
-            strSQL = "INSERT INTO " & Tablename & " (Benutzername,Passwort,Administrator,Mitarbeiter,Gast,LKZ) VALUES ('" & Replace(Replace(NewBenutzername, "\", "\\"), "'", "''") & "','Archiv$" & Trim(DateAndTime.Year(DateAndTime.Now)) & "#',0,0,1,'N')"
+            strSQL = "INSERT INTO " & Tablename & " (Benutzername,Passwort,Administrator,Mitarbeiter,Gast,LKZ) VALUES ('" & Replace(Replace(NewBenutzername, "\", "\\"), "'", "''") & "','" & Initialpasswort & "',0,0,1,'N')"
             Message = oDBClasses.ExecSQLSQLMySql(strSQL)
         End If
 
@@ -67,7 +73,7 @@ Partial Public Class Einstellungen
         End If
 
         If LoginForm1.DBtyp = "MSSQL" Then
-            strSQL = "SELECT * FROM " & Tablename & " WHERE (LKZ='N' OR ISNULL(LKZ,1)=1) ORDER BY Benutzername "
+            strSQL = "SELECT * FROM " & Tablename & " WHERE (LKZ='N' OR LKZ IS NULL) ORDER BY Benutzername "
             oDBClasses.Load_RadDatagrid(strSQL, DataGridView1, dataTable1, dtSet, oleConn1, dtCmd, PW, cbldr, myBindingSource)
         Else
             strSQL = "SELECT * FROM " & Tablename & " WHERE LKZ='N' ORDER BY Benutzername "
@@ -78,7 +84,7 @@ Partial Public Class Einstellungen
         Label2.Text = PW
         Label2.Refresh()
         Me.Cursor = System.Windows.Forms.Cursors.Default
-        Telerik.WinControls.RadMessageBox.Show(Me, "Das Initialpasswort für den Benutzer '" & NewBenutzername & "' lautet: 'Archiv$" & Trim(DateAndTime.Year(DateAndTime.Now)) & "#'", "Information")
+        Telerik.WinControls.RadMessageBox.Show(Me, "Das Initialpasswort für den Benutzer '" & NewBenutzername & "' lautet: '" & Initialpasswort & "'", "Information")
         RadPageViewPage2.Refresh()
 
     End Sub

@@ -26,6 +26,11 @@ Partial Public Class Einstellungen
             Exit Sub
         End If
 
+        If MS_SQLServer.Text <> "" And MariaDBServer.Text <> "" Then
+            RadMessageBox.Show(Me, "Bitte nur einen Datenbankserver eingeben: SQL Server oder MariaDB!", "Fehler")
+            Exit Sub
+        End If
+
         If Admin.Text = "" Or AdminPW.Text = "" Then
             RadMessageBox.Show(Me, "Bitte den Benutzernamen und das Passwort des Datenbankadministrators zum Initialisieren eingeben!", "Fehler")
             Exit Sub

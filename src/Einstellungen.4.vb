@@ -11,8 +11,11 @@ Partial Public Class Einstellungen
         'DB Access
         Try
             ' Exactly one of the three branches runs, and only when at most one server field is
-            ' filled. If both MS_SQLServer and MariaDBServer hold text, nothing is written, no
-            ' message appears and the dialog stays open.
+            ' filled. If both MS_SQLServer and MariaDBServer hold text, nothing is written and a
+            ' message asks for one server; the dialog stays open.
+            If MS_SQLServer.Text <> "" And MariaDBServer.Text <> "" Then
+                RadMessageBox.Show(Me, "Bitte nur einen Datenbankserver eingeben: SQL Server oder MariaDB!", "Fehler")
+            End If
             If MS_SQLServer.Text <> "" And MariaDBServer.Text = "" Then
                 'String wurde mit Werten gefüllt
                 oDBClasses.IniWrite("Konfiguration", "Servername", MS_SQLServer.Text)
@@ -168,8 +171,8 @@ Partial Public Class Einstellungen
             End If
             If LoginForm1.DBtyp = "MSSQL" Then
                 ' On SQL Server, rows whose LKZ is NULL are listed as well, because
-                ' ISNULL(LKZ,1)=1 holds for them. The MariaDB query lists only rows with 'N'.
-                strSQL3 = "SELECT * FROM " & Tablename3 & " WHERE (LKZ='N' OR ISNULL(LKZ,1)=1) ORDER BY Bereich "
+                ' LKZ IS NULL holds for them. The MariaDB query lists only rows with 'N'.
+                strSQL3 = "SELECT * FROM " & Tablename3 & " WHERE (LKZ='N' OR LKZ IS NULL) ORDER BY Bereich "
                 oDBClasses.Load_RadDatagrid(strSQL3, DataGridView3, dataTable3, dtSet3, oleConn3, dtCmd3, strErr, cbldr3, myBindingSource3)
             Else
                 strSQL3 = "SELECT * FROM " & Tablename3 & " WHERE LKZ='N' ORDER BY Bereich "

@@ -67,7 +67,7 @@ Partial Public Class Einstellungen
         If LoginForm1.DBtyp = "MSSQL" Then
             ' The MSSQL filter also lists users whose LKZ is NULL. The MySQL filter lists only
             ' LKZ='N', so NULL-flagged rows are hidden there.
-            strSQL = "SELECT * FROM " & Tablename & " WHERE (LKZ='N' OR ISNULL(LKZ,1)=1) ORDER BY Benutzername "
+            strSQL = "SELECT * FROM " & Tablename & " WHERE (LKZ='N' OR LKZ IS NULL) ORDER BY Benutzername "
             ' Each database type has its own connection, command and builder fields. The binding
             ' source is shared.
             oDBClasses.Load_RadDatagrid(strSQL, DataGridView1, dataTable1, dtSet, oleConn1, dtCmd, strFehler, cbldr, myBindingSource)
@@ -249,7 +249,7 @@ Partial Public Class Einstellungen
             ' Reloaded after the insert so the new assignment shows. Name and area come from
             ' subqueries, and their aliases must match the column keys used in
             ' SetFormatting_dataGridView4. The ID is the assignment's own ID.
-            strSQL4 = "SELECT ID,(Select Benutzername from Benutzerverwaltung Where " & Tablename4 & ".BenutzerID=Benutzerverwaltung.ID) as Name, (Select Bereich from Bereiche Where " & Tablename4 & ".BereichID=ID) as Bereich,LKZ FROM " & Tablename4 & " WHERE (LKZ='N' OR ISNULL(LKZ,1)=1) ORDER BY BenutzerID "
+            strSQL4 = "SELECT ID,(Select Benutzername from Benutzerverwaltung Where " & Tablename4 & ".BenutzerID=Benutzerverwaltung.ID) as Name, (Select Bereich from Bereiche Where " & Tablename4 & ".BereichID=ID) as Bereich,LKZ FROM " & Tablename4 & " WHERE (LKZ='N' OR LKZ IS NULL) ORDER BY BenutzerID "
             oDBClasses.Load_RadDatagrid(strSQL4, RadGridView1, dataTable4, dtSet4, oleConn5, dtCmd5, strFehler1, cbldr5, myBindingSource4)
         Else
             strSQL4 = "SELECT ID,(Select Benutzername from Benutzerverwaltung Where " & Tablename4 & ".BenutzerID=Benutzerverwaltung.ID) as Name, (Select Bereich from Bereiche Where " & Tablename4 & ".BereichID=ID) as Bereich,LKZ FROM " & Tablename4 & " WHERE LKZ='N' ORDER BY BenutzerID "
@@ -399,7 +399,7 @@ Partial Public Class Einstellungen
         If LoginForm1.DBtyp = "MSSQL" Then
             ' Same visibility rule as the user list: MSSQL also shows NULL-flagged areas, MySQL
             ' only 'N'.
-            strSQL3 = "SELECT * FROM " & Tablename3 & " WHERE (LKZ='N' OR ISNULL(LKZ,1)=1) ORDER BY Bereich "
+            strSQL3 = "SELECT * FROM " & Tablename3 & " WHERE (LKZ='N' OR LKZ IS NULL) ORDER BY Bereich "
             oDBClasses.Load_RadDatagrid(strSQL3, DataGridView3, dataTable3, dtSet3, oleConn3, dtCmd3, strFehler, cbldr3, myBindingSource3)
         Else
             strSQL3 = "SELECT * FROM " & Tablename3 & " WHERE LKZ='N' ORDER BY Bereich "

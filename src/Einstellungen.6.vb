@@ -167,7 +167,7 @@ Partial Public Class Einstellungen
             ' On SQL Server, rows whose LKZ is NULL are also shown. The MySQL query shows only LKZ
             ' = 'N'. Name and Bereich come from subqueries, so a missing user or area gives NULL
             ' rather than dropping the row. ORDER BY Bereich sorts by the area name alias.
-            strSQL4 = "SELECT ID,(Select Benutzername from Benutzerverwaltung Where " + Tablename4 + ".BenutzerID=Benutzerverwaltung.ID) as Name, (Select Bereich from Bereiche Where " + Tablename4 + ".BereichID=ID) as Bereich,LKZ FROM " + Tablename4 + " WHERE (LKZ='N' OR ISNULL(LKZ,1)=1) ORDER BY Bereich "
+            strSQL4 = "SELECT ID,(Select Benutzername from Benutzerverwaltung Where " + Tablename4 + ".BenutzerID=Benutzerverwaltung.ID) as Name, (Select Bereich from Bereiche Where " + Tablename4 + ".BereichID=ID) as Bereich,LKZ FROM " + Tablename4 + " WHERE (LKZ='N' OR LKZ IS NULL) ORDER BY Bereich "
             oDBClasses.Load_RadDatagrid(strSQL4, RadGridView1, dataTable4, dtSet4, oleConn5, dtCmd5, strLabelText, cbldr5, myBindingSource4)
         Else
             ' This query has the same columns as the SQL Server one, so
@@ -185,7 +185,8 @@ Partial Public Class Einstellungen
 
         Me.Cursor = Cursors.Default
 
-        RadGridView1.Focus()
+        ' Only the page load moves the focus; a list that rereads its entries keeps it.
+        If Art = "0" Then RadGridView1.Focus()
 
     End Sub
 

@@ -350,7 +350,7 @@ Partial Class Einstellungen
         Me.Scanordner.BackColor = System.Drawing.Color.White
         Me.Scanordner.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Scanordner.Location = New System.Drawing.Point(10, 536)
-        Me.Scanordner.MaxLength = 30
+        Me.Scanordner.MaxLength = 255
         Me.Scanordner.Name = "Scanordner"
         Me.Scanordner.NullText = "z. B. C:\scans"
         Me.Scanordner.Size = New System.Drawing.Size(400, 29)

@@ -307,7 +307,7 @@ Partial Public Class Form1
 
             Me.RadGridView3.MasterTemplate.SortDescriptors.Clear()
             Dim sortDescriptor1 As Telerik.WinControls.Data.SortDescriptor = New Telerik.WinControls.Data.SortDescriptor()
-            sortDescriptor1.PropertyName = "Ordnerdatum"
+            sortDescriptor1.PropertyName = "Belegzuordnung"
             sortDescriptor1.Direction = ListSortDirection.Descending
             Me.RadGridView3.MasterTemplate.SortDescriptors.Add(sortDescriptor1)
 

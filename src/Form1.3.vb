@@ -57,23 +57,24 @@ Partial Public Class Form1
     End Function
 
     Private Shared Function Downloadfile() As Boolean
-        Dim CurrentVersion As Integer
-        Dim readVersion As Integer
+        Dim CurrentVersion As Version
+        Dim readVersion As Version
 
         Dim downloadUrl = "https://downloads.example/wp-content/uploads/doc2archivapp_x64/"
         Dim FileName = "Version_Doc2ArchivSetup.txt"
 
-        Dim client As New WebClient()
         Dim strpath As String
         strpath = downloadUrl & FileName
-        client.DownloadFile(strpath, FileName)
         FileName = Application.StartupPath + "\" + FileName
+        Using client As New WebClient()
+            client.DownloadFile(strpath, FileName)
+        End Using
         Dim strversion As String = ""
         Using reader As StreamReader = New StreamReader(FileName)
             strversion = reader.ReadToEnd
         End Using
-        readVersion = Replace(strversion, ".", "")
-        CurrentVersion = Replace(System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString(), ".", "")
+        readVersion = New Version(strversion.Trim())
+        CurrentVersion = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version
 
         If (readVersion > CurrentVersion) Then
             Downloadfile = True
@@ -121,6 +122,7 @@ Partial Public Class Form1
 
         If Trim(RadTextBox4.Text) = "" Then
             RadMessageBox.Show(Me, "Bitte einen Suchbegriff eingeben!", "Fehler")
+            RadGridView1.ResumeLayout()
             Exit Sub
         End If
 
@@ -132,6 +134,7 @@ Partial Public Class Form1
         If (jahrstart = "0000" And jahrende = "0000" And monstart = "00" And monende = "00") Or (jahrstart <> "0000" And jahrende <> "0000" And monstart <> "00" And monende <> "00") Then
         Else
             RadMessageBox.Show(Me, "Bitte Zeitraum vollständig auswählen!", "Fehler")
+            RadGridView1.ResumeLayout()
             Exit Sub
         End If
 
@@ -142,7 +145,8 @@ Partial Public Class Form1
         " (SELECT (Select Bereich from Bereiche where ID=Zugriffsbeschraenkungen.BereichID) AS Docgruppe FROM Zugriffsbeschraenkungen WHERE BenutzerID=" & Trim(LoginForm1.UserID) & ") and ("
 
         For idx = 0 To ostring.length - 1
-            If idx = 0 Then
+            ' The first term that is not empty comes right after the opening parenthesis.
+            If strSQL1.EndsWith("(") Then
                 If Trim(ostring(idx)) <> "" Then
                     strSQL1 &= "UPPER(Inhalt) Like '%" & SqlEscape(Trim(ostring(idx))) & "%'"
                 End If
@@ -153,7 +157,7 @@ Partial Public Class Form1
             End If
         Next
         If jahrstart <> "0000" And jahrende <> "0000" And monstart <> "00" And monende <> "00" Then
-            strSQL1 &= ") and Ordnerdatum between '" & jahrstart & "-" & monstart & "-01' and '" & jahrende & "-" & monende & "-31' "
+            strSQL1 &= ") and Ordnerdatum between '" & jahrstart & "-" & monstart & "-01' and '" & Format(DateSerial(CInt(jahrende), CInt(monende) + 1, 0), "yyyy-MM-dd") & "' "
         Else
             strSQL1 &= ") "
         End If
@@ -180,7 +184,7 @@ Partial Public Class Form1
 
         RadGridView1.MasterTemplate.SortDescriptors.Clear()
         sortDesc = New SortDescriptor()
-        sortDesc.PropertyName = "Ordnerdatum"
+        sortDesc.PropertyName = "Belegzuordnung"
         sortDesc.Direction = System.ComponentModel.ListSortDirection.Descending
         RadGridView1.MasterTemplate.SortDescriptors.Add(sortDesc)
 
@@ -230,6 +234,7 @@ Partial Public Class Form1
 
 
         Me.Cursor = Cursors.Default
+        RadGridView1.ResumeLayout()
 
     End Sub
 

@@ -61,6 +61,8 @@ Partial Public Class Form1
             RadMessageBox.Show(Me, "Bitte Ordner auswählen!", "Fehler")
             Exit Sub
         End If
+        ' Each file is listed at most once, so there is room for every file of the folder.
+        ReDim dateiname_ok(folders.Count)
         If RadTextBox5.Text = "" Then
                 RadMessageBox.Show(Me, "Bitte Suchbegriff(e) eingeben!", "Fehler")
             Else
@@ -247,7 +249,7 @@ Partial Public Class Form1
                         ' later spreadsheet import, including the .xls branch.
                         Telerik.Windows.Documents.Spreadsheet.Formatting.FormatHelper.CultureHelper = New SpreadsheetCultureHelper(New CultureInfo("de-DE"))
 
-                        Using input As Stream = New FileStream(elem, FileMode.Open)
+                        Using input As Stream = New FileStream(elem, FileMode.Open, FileAccess.Read)
                             Try
                                 workbook = formatProvider.Import(input)
                             Catch ex As Exception
@@ -260,6 +262,7 @@ Partial Public Class Form1
                         ' A file matches as soon as one term is found anywhere in the cell values,
                         ' ignoring case.
                         For ii = 0 To data.length - 1
+                            If Trim(data(ii)) = "" Then Continue For
                             Dim findOptions As Telerik.Windows.Documents.Spreadsheet.Model.FindOptions = New Telerik.Windows.Documents.Spreadsheet.Model.FindOptions With {
                          .FindBy = FindBy.Rows,
                          .FindIn = FindInContentType.Values,
@@ -284,7 +287,7 @@ Zweiter:
                         Dim workbook As New Workbook
                         Dim formatProvider As IWorkbookFormatProvider = New XlsFormatProvider()
 
-                        Using input As Stream = New FileStream(elem, FileMode.Open)
+                        Using input As Stream = New FileStream(elem, FileMode.Open, FileAccess.Read)
 
                             Try
                                 workbook = formatProvider.Import(input)
@@ -296,6 +299,7 @@ Zweiter:
                         End Using
 
                         For ii = 0 To data.length - 1
+                            If Trim(data(ii)) = "" Then Continue For
                             Dim findOptions As Telerik.Windows.Documents.Spreadsheet.Model.FindOptions = New Telerik.Windows.Documents.Spreadsheet.Model.FindOptions With {
                         .FindBy = FindBy.Rows,
                         .FindIn = FindInContentType.Values,
@@ -318,9 +322,8 @@ Zweiter2:
                     ElseIf Strings.InStr(elem, ".rtf") > 0 Or Strings.InStr(elem, ".RTF") > 0 Then
                         Dim radFlowDocument As RadFlowDocument
                         Using input As Stream = File.OpenRead(elem)
-                            ' This is the plain-text provider, so the file is searched as raw
-                            ' text.
-                            radFlowDocument = txtFormatProvider.Import(input)
+                            ' The RTF provider reads the document's text, without its markup.
+                            radFlowDocument = rtfFormatProvider.Import(input)
                         End Using
                         Dim editor As New RadFlowDocumentEditor(radFlowDocument)
                         ' Matches the whole entered text as one phrase.
@@ -335,7 +338,7 @@ Zweiter2:
 
                         Dim radFlowDocument As RadFlowDocument
                         Using input As Stream = File.OpenRead(elem)
-                            radFlowDocument = txtFormatProvider.Import(input)
+                            radFlowDocument = htmlFormatProvider.Import(input)
                         End Using
                         Dim editor As New RadFlowDocumentEditor(radFlowDocument)
                         Dim findResults As ReadOnlyCollection(Of Telerik.Windows.Documents.Flow.TextSearch.FindResult) = editor.FindAll(RadTextBox5.Text)
@@ -355,23 +358,27 @@ Zweiter2:
 
                         Dim found As Boolean
                         found = False
-                        While RDR.Read
-                            ' Only nodes with a non-blank value are checked: text, attributes and
-                            ' the like.
-                            If Trim(RDR.Value) <> "" Then
-                                For m = 0 To data.length - 1
-                                    ' Skips the empty elements left by Split. The match is a
-                                    ' case-insensitive substring test, so "ARCH" also hits
-                                    ' "ARCHIV".
-                                    If Trim(data(m)) <> "" And Strings.InStr(Strings.UCase(Strings.Trim(RDR.Value)), UCase(data(m))) > 0 Then
-                                        found = True
-                                        ' The first hit ends reading; the reader is closed in both
-                                        ' cases.
-                                        GoTo zw2
-                                    End If
-                                Next
-                            End If
-                        End While
+                        Try
+                            While RDR.Read
+                                ' Only nodes with a non-blank value are checked: text, attributes and
+                                ' the like.
+                                If Trim(RDR.Value) <> "" Then
+                                    For m = 0 To data.length - 1
+                                        ' Skips the empty elements left by Split. The match is a
+                                        ' case-insensitive substring test, so "ARCH" also hits
+                                        ' "ARCHIV".
+                                        If Trim(data(m)) <> "" And Strings.InStr(Strings.UCase(Strings.Trim(RDR.Value)), UCase(data(m))) > 0 Then
+                                            found = True
+                                            ' The first hit ends reading; the reader is closed in both
+                                            ' cases.
+                                            GoTo zw2
+                                        End If
+                                    Next
+                                End If
+                            End While
+                        Catch ex As XmlException
+                            ' A malformed file is no hit; the search goes on with the next file.
+                        End Try
 zw2:
                         RDR.Close()
 
@@ -412,9 +419,7 @@ NextP:
 
                 Next
 
-                ' dateiname_ok is filled from index 1, while the Id column is zero-based. The
-                ' array holds at most 1000 hits. One more raises an exception that ends the search
-                ' in the Catch below, and no rows are listed.
+                ' dateiname_ok is filled from index 1, while the Id column is zero-based.
                 For w = 1 To i
                     table.Rows.Add(w - 1, dateiname_ok(w))
                 Next

@@ -216,11 +216,11 @@ Partial Public Class Form1
                 ElseIf My.Computer.FileSystem.FileExists(deletefilename) Then
                     ' Datei löschen
                     If LoginForm1.DBtyp = "MSSQL" Then
-                        strSQL1 = "DELETE FROM Archiv WHERE (Dateiname = '" & Replace(deletefilename, "'", "''") & "')"
+                        strSQL1 = "DELETE FROM Archiv WHERE (Dateiname = '" & Replace(delfilename, "'", "''") & "')"
                         error_text1 = oDBClasses.ExecSQLSQL(strSQL1)
 
                     Else
-                        strSQL1 = "DELETE FROM Archiv WHERE (Dateiname = '" & MySqlLiteral(deletefilename) & "')"
+                        strSQL1 = "DELETE FROM Archiv WHERE (Dateiname = '" & MySqlLiteral(delfilename) & "')"
                         error_text1 = oDBClasses.ExecSQLSQLMySql(strSQL1)
 
                     End If

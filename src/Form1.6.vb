@@ -299,7 +299,7 @@ Partial Public Class Form1
                             For i2 As Integer = 0 To source2.Pages.Length - 1
                                 anz = anz + 1
                                 version = String.Format(destFilename, i2 + 1)
-                                Using writer2 As New PdfStreamWriter(File.OpenWrite(version))
+                                Using writer2 As New PdfStreamWriter(File.Create(version))
                                     Dim page2 As PdfPageSource = source2.Pages(i2)
                                     writer2.WritePage(page2)
                                 End Using
@@ -324,6 +324,7 @@ Partial Public Class Form1
 
                                 h1(0) = "*** Archiv ***"
                                 subocr(version, h1, docfilename)
+                                My.Computer.FileSystem.DeleteFile(version)
 
                                 ProgressBar3.Value1 = anz
                                 ProgressBar3.Refresh()
@@ -361,7 +362,7 @@ Partial Public Class Form1
                                 Dim workbook As New Workbook()
                                 Dim xlsxProvider As New XlsxFormatProvider()
                                 FormatHelper.CultureHelper = New SpreadsheetCultureHelper(New CultureInfo("de-DE"))
-                                Using input As Stream = New FileStream(fname, FileMode.Open)
+                                Using input As Stream = New FileStream(fname, FileMode.Open, FileAccess.Read)
                                     Try
                                         workbook = xlsxProvider.Import(input)
                                     Catch ex As Exception
@@ -371,7 +372,7 @@ Partial Public Class Form1
                                 End Using
                                 For Each worksheet As Worksheet In workbook.Worksheets
                                     Dim usedRange As CellRange = worksheet.GetUsedCellRange(New IPropertyDefinition() {CellPropertyDefinitions.ValueProperty})
-                                    Dim anzzellen As Integer = usedRange.ToIndex.RowIndex * usedRange.ToIndex.ColumnIndex
+                                    Dim anzzellen As Integer = (usedRange.ToIndex.RowIndex - usedRange.FromIndex.RowIndex + 1) * (usedRange.ToIndex.ColumnIndex - usedRange.FromIndex.ColumnIndex + 1)
                                     If anzzellen > 1000 Then
                                         xlsx = ""
                                         ver = "Achtung! Es müssen " & Trim(anzzellen.ToString) & " Zellen (> 1000) digitalisiert werden. Dieses wird sehr lange dauern. Abbrechen?"
@@ -390,7 +391,7 @@ Partial Public Class Form1
                                             Dim printValue As ICellValue = worksheet.Cells(rowIndexx, columnIndex).GetValue().Value
                                             Dim format As CellValueFormat = worksheet.Cells(rowIndexx, columnIndex).GetFormat().Value
 
-                                            If value.ValueType <> CellValueType.Text Then
+                                            If value.ValueType <> CellValueType.Text And value.ValueType <> CellValueType.Formula Then
                                                 Try
                                                     Dim db As Double = Convert.ToDouble(printValue.RawValue)
                                                     Dim dt As DateTime? = FormatHelper.ConvertDoubleToDateTime(db)
@@ -431,7 +432,7 @@ Partial Public Class Form1
                                     Dim xlsProvider As New XlsFormatProvider()
 
                                     FormatHelper.CultureHelper = New SpreadsheetCultureHelper(New CultureInfo("de-DE"))
-                                    Using input As Stream = New FileStream(fname, FileMode.Open)
+                                    Using input As Stream = New FileStream(fname, FileMode.Open, FileAccess.Read)
                                         Try
                                             workbook = xlsProvider.Import(input)
                                         Catch ex As Exception
@@ -441,7 +442,7 @@ Partial Public Class Form1
                                     End Using
                                     For Each worksheet As Worksheet In workbook.Worksheets
                                         Dim usedRange As CellRange = worksheet.GetUsedCellRange(New IPropertyDefinition() {CellPropertyDefinitions.ValueProperty})
-                                        Dim anzzellen As Integer = usedRange.ToIndex.RowIndex * usedRange.ToIndex.ColumnIndex
+                                        Dim anzzellen As Integer = (usedRange.ToIndex.RowIndex - usedRange.FromIndex.RowIndex + 1) * (usedRange.ToIndex.ColumnIndex - usedRange.FromIndex.ColumnIndex + 1)
                                         If anzzellen > 1000 Then
                                             xlsx = ""
                                             ver = "Achtung! Es müssen " & Trim(anzzellen.ToString) & " Zellen (> 1000) digitalisiert werden. Dieses wird sehr lange dauern. Abbrechen?"
@@ -460,7 +461,7 @@ Partial Public Class Form1
                                                 Dim printValue As ICellValue = worksheet.Cells(rowIndexx, columnIndex).GetValue().Value
                                                 Dim format As CellValueFormat = worksheet.Cells(rowIndexx, columnIndex).GetFormat().Value
 
-                                                If value.ValueType <> CellValueType.Text Then
+                                                If value.ValueType <> CellValueType.Text And value.ValueType <> CellValueType.Formula Then
                                                     Try
                                                         Dim db As Double = Convert.ToDouble(printValue.RawValue)
                                                         Dim dt As DateTime? = FormatHelper.ConvertDoubleToDateTime(db)
@@ -522,12 +523,19 @@ Partial Public Class Form1
                                                 reader = New XmlTextReader(fname)
                                                 reader.XmlResolver = Nothing
                                                 reader.WhitespaceHandling = WhitespaceHandling.None
-                                                Do While (reader.Read())
-                                                    If Trim(reader.Value) <> "" Then
-                                                        inhalt = inhalt & " " & Trim(reader.Value)
-                                                    End If
-                                                Loop
-                                                reader.Close()
+                                                Try
+                                                    Do While (reader.Read())
+                                                        If Trim(reader.Value) <> "" Then
+                                                            inhalt = inhalt & " " & Trim(reader.Value)
+                                                        End If
+                                                    Loop
+                                                Catch ex As XmlException
+                                                    ' A malformed file is counted as an error and not archived.
+                                                    xlserr = xlserr + 1
+                                                    GoTo Weiter
+                                                Finally
+                                                    reader.Close()
+                                                End Try
                                             Else
                                                 If InStr(fname, ".txt") > 0 Or InStr(fname, ".TXT") > 0 Then
                                                     Dim dProvider As Flow.FormatProviders.Txt.TxtFormatProvider = New Flow.FormatProviders.Txt.TxtFormatProvider()

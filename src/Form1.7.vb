@@ -22,8 +22,12 @@ Partial Public Class Form1
             aNode.Tag = subDir
             aNode.ImageKey = "folder"
             ' Child folders are walked and attached before this node is added to its parent. A
-            ' folder that cannot be read throws here and stops the walk.
-            subSubDirs = subDir.GetDirectories()
+            ' folder that cannot be read is shown without subfolders.
+            Try
+                subSubDirs = subDir.GetDirectories()
+            Catch ex As UnauthorizedAccessException
+                subSubDirs = {}
+            End Try
             If subSubDirs.Length <> 0 Then
                 GetDirectories(subSubDirs, aNode)
             End If
@@ -43,10 +47,8 @@ Partial Public Class Form1
 
 
             Dim np As String = CStr(e.Value).ToString
-            ' This matches ".PDF" anywhere in the upper-cased path, not only at the end, so
-            ' "a.pdf.txt" also opens in the viewer.
-            Dim p As Integer = InStr(UCase(np), ".PDF")
-            If p > 0 Then
+            ' Only a path that ends in ".pdf", in any case, opens in the viewer.
+            If UCase(np).EndsWith(".PDF") Then
                 RadPdfViewer2.LoadDocument(np)
                 ' The rotation is compared by its enum name; only 270 degrees is reset to 0, and
                 ' other angles stay as they are after loading.
@@ -106,7 +108,7 @@ Partial Public Class Form1
     End Sub
     Private Function getFileBytes(ByVal currentFilePath As String) As Byte()
         'read the incoming file into a FileStream
-        Dim fs As New FileStream(currentFilePath, FileMode.Open)
+        Dim fs As New FileStream(currentFilePath, FileMode.Open, FileAccess.Read)
         ' CInt throws an OverflowException for files larger than Integer.MaxValue bytes, so only
         ' files under about 2 GB can be read here.
         Dim fileLength As Integer = CInt(fs.Length)

@@ -28,9 +28,10 @@ Public Class InputBox
         m_BlankValid = BlankValid
         Lbl_Prompt.Text = PromptText
         Me.Text = TitleText
-        ' Assigning the text raises TextChanged, which enables OK according to m_BlankValid, so
-        ' m_BlankValid has to be set above first.
+        ' TextChanged enables OK according to m_BlankValid, so m_BlankValid has to be set above
+        ' first. It is called here as well, as an unchanged text raises no TextChanged.
         VTextBox1.Text = DefaultText
+        VTextBox1_TextChanged(VTextBox1, EventArgs.Empty)
         ' Blocks until a button handler closes the form; m_ReturnText and DialogResult are only
         ' read afterwards.
         MyBase.ShowDialog()

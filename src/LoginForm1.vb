@@ -288,7 +288,12 @@ Public Class LoginForm1
     Private Sub GetIPAddress(ByVal Sname As String, ByRef IP As String)
         'macht aus dem Servername1 bei Bedarf die IP
         Dim Server As String = Sname
-        Dim ipAddress As System.Net.IPAddress() = System.Net.Dns.GetHostAddresses(Server)
+        Dim ipAddress As System.Net.IPAddress() = {}
+        Try
+            ipAddress = System.Net.Dns.GetHostAddresses(Server)
+        Catch ex As System.Net.Sockets.SocketException
+            ' Without an address the server name stays as it was entered.
+        End Try
         Dim result As String = String.Empty
 
         Dim nummer As Integer
@@ -466,7 +471,7 @@ Public Class LoginForm1
                 Loginname = VTextBox1.Text
 
 
-                SQL = "SELECT * FROM [" & DBArchivName & "].[dbo].[Benutzerverwaltung] WHERE UPPER(Benutzername) = '" & Replace(UCase(VTextBox1.Text), "'", "''") & "' AND UPPER(Passwort) = '" & Replace(UCase(VTextBox2.Text), "'", "''") & "' AND LKZ='N'"
+                SQL = "SELECT * FROM [" & DBArchivName & "].[dbo].[Benutzerverwaltung] WHERE UPPER(Benutzername) = '" & Replace(UCase(VTextBox1.Text), "'", "''") & "' AND Passwort COLLATE Latin1_General_CS_AS = '" & Replace(VTextBox2.Text, "'", "''") & "' AND LKZ='N'"
                 Errmsg = ""
 
                 oDBClasses.Load_Tabledata(SQL, dtblprodukte, objConnection, Errmsg)
@@ -502,7 +507,7 @@ Public Class LoginForm1
                 Loginname = VTextBox1.Text
 
 
-                SQL = "SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = '" & MySqlHelper.EscapeString(UCase(VTextBox1.Text)) & "' AND UPPER(Passwort) = '" & MySqlHelper.EscapeString(UCase(VTextBox2.Text)) & "' AND LKZ='N'"
+                SQL = "SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = '" & MySqlHelper.EscapeString(UCase(VTextBox1.Text)) & "' AND BINARY Passwort = '" & MySqlHelper.EscapeString(VTextBox2.Text) & "' AND LKZ='N'"
                 Errmsg = ""
 
                 oDBClasses.Load_TabledataMySql(SQL, dtblprodukte, objConnectionMySql, Errmsg)
@@ -580,7 +585,7 @@ Public Class LoginForm1
                     Loginname = VTextBox1.Text
 
 
-                    SQL = "SELECT * FROM [Benutzerverwaltung] WHERE UPPER(Benutzername) = '" & Replace(UCase(VTextBox1.Text), "'", "''") & "' AND UPPER(Passwort) = '" & Replace(UCase(VTextBox2.Text), "'", "''") & "' AND LKZ='N'"
+                    SQL = "SELECT * FROM [Benutzerverwaltung] WHERE UPPER(Benutzername) = '" & Replace(UCase(VTextBox1.Text), "'", "''") & "' AND Passwort COLLATE Latin1_General_CS_AS = '" & Replace(VTextBox2.Text, "'", "''") & "' AND LKZ='N'"
                     Errmsg = ""
 
                     oDBClasses.Load_Tabledata(SQL, dtblprodukte, objConnection, Errmsg)
@@ -635,7 +640,7 @@ Public Class LoginForm1
                     Loginname = VTextBox1.Text
 
 
-                    SQL = "SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = '" & MySqlHelper.EscapeString(UCase(VTextBox1.Text)) & "' AND UPPER(Passwort) = '" & MySqlHelper.EscapeString(UCase(VTextBox2.Text)) & "' AND LKZ='N'"
+                    SQL = "SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = '" & MySqlHelper.EscapeString(UCase(VTextBox1.Text)) & "' AND BINARY Passwort = '" & MySqlHelper.EscapeString(VTextBox2.Text) & "' AND LKZ='N'"
                     Errmsg = ""
 
                     oDBClasses.Load_TabledataMySql(SQL, dtblprodukte, objConnectionMySql, Errmsg)

@@ -64,29 +64,35 @@ Public Class Passwort
         '
         If LoginForm1.DBtyp = "MSSQL" Then
             If VTextBox1.Text = VTextBox2.Text And VTextBox1.Text <> "" Then
-                DialogResult = Windows.Forms.DialogResult.OK
                 SQLConnection1 = New System.Data.SqlClient.SqlConnection(Replace(Replace(Replace(Replace(ConfigurationManager.AppSettings("ARCHIVDBConnectionString"), "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser))
-                SQLcmd = New System.Data.SqlClient.SqlCommand("SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = @Benutzername AND UPPER(Passwort) = @Passwort AND LKZ='N'", SQLConnection1)
+                SQLcmd = New System.Data.SqlClient.SqlCommand("SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = @Benutzername AND Passwort = @Passwort COLLATE Latin1_General_CS_AS AND LKZ='N'", SQLConnection1)
                 SQLcmd.Parameters.AddWithValue("@Benutzername", UCase(LoginForm1.VTextBox1.Text))
-                SQLcmd.Parameters.AddWithValue("@Passwort", UCase(altes_PW.Text))
+                SQLcmd.Parameters.AddWithValue("@Passwort", altes_PW.Text)
 
-                SQLConnection1.Open()
+                Try
+                    SQLConnection1.Open()
+                Catch ex As Exception
+                    RadMessageBox.Show(Me, "Datenbank existiert nicht.", "Konfigurationsfehler")
+                    Exit Sub
+                End Try
                 Dim datareader As System.Data.SqlClient.SqlDataReader
                 datareader = SQLcmd.ExecuteReader
 
                 If datareader.Read Then
                     SQLConnection1.Close()
-                    cmdText = "UPDATE Benutzerverwaltung SET Passwort=@NeuesPasswort WHERE UPPER(Benutzername) = @Benutzername AND UPPER(Passwort) = @Passwort AND LKZ='N'"
+                    cmdText = "UPDATE Benutzerverwaltung SET Passwort=@NeuesPasswort WHERE UPPER(Benutzername) = @Benutzername AND Passwort = @Passwort COLLATE Latin1_General_CS_AS AND LKZ='N'"
                     SQLConnection1 = New System.Data.SqlClient.SqlConnection(Replace(Replace(Replace(Replace(ConfigurationManager.AppSettings("ARCHIVDBConnectionString"), "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser))
                     SQLConnection1.Open()                                   ' Connection zur Datenbank aufbauen
                     SQLcmd = New System.Data.SqlClient.SqlCommand(cmdText, SQLConnection1)
                     SQLcmd.Parameters.AddWithValue("@NeuesPasswort", VTextBox1.Text)
                     SQLcmd.Parameters.AddWithValue("@Benutzername", UCase(LoginForm1.VTextBox1.Text))
-                    SQLcmd.Parameters.AddWithValue("@Passwort", UCase(altes_PW.Text))
+                    SQLcmd.Parameters.AddWithValue("@Passwort", altes_PW.Text)
                     Try
                         SQLcmd.ExecuteNonQuery()
                     Catch ex As System.Data.SqlClient.SqlException
                         RadMessageBox.Show(Me, ex.ErrorCode & ": " & ex.Message & " SQL: " & cmdText, "Fehler")
+                        SQLConnection1.Close()
+                        Exit Sub
                     End Try
                     SQLcmd = Nothing
                     SQLConnection1.Close()
@@ -94,9 +100,11 @@ Public Class Passwort
 
                     m_ReturnText = ""       ' reset the returntext
                     m_ReturnText2 = ""       ' reset the returntext
+                    DialogResult = Windows.Forms.DialogResult.OK
                     RadMessageBox.Show(Me, "Das Kennwort wurde geändert!", "Information")
                     Me.Close()
                 Else
+                    SQLConnection1.Close()
                     RadMessageBox.Show(Me, "Das alte Kennwort stimmt nicht mit dem Benutzernamen überein!", "Fehler")
                 End If
             Else
@@ -104,29 +112,35 @@ Public Class Passwort
             End If
         Else
             If VTextBox1.Text = VTextBox2.Text And VTextBox1.Text <> "" Then
-                DialogResult = Windows.Forms.DialogResult.OK
                 SQLConnection2 = New MySql.Data.MySqlClient.MySqlConnection(Replace(Replace(Replace(Replace(ConfigurationManager.AppSettings("MySQLDB"), "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser))
-                SQLcmd2 = New MySql.Data.MySqlClient.MySqlCommand("SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = @Benutzername AND UPPER(Passwort) = @Passwort AND LKZ='N'", SQLConnection2)
+                SQLcmd2 = New MySql.Data.MySqlClient.MySqlCommand("SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = @Benutzername AND BINARY Passwort = @Passwort AND LKZ='N'", SQLConnection2)
                 SQLcmd2.Parameters.AddWithValue("@Benutzername", UCase(LoginForm1.VTextBox1.Text))
-                SQLcmd2.Parameters.AddWithValue("@Passwort", UCase(altes_PW.Text))
+                SQLcmd2.Parameters.AddWithValue("@Passwort", altes_PW.Text)
 
-                SQLConnection2.Open()
+                Try
+                    SQLConnection2.Open()
+                Catch ex As Exception
+                    RadMessageBox.Show(Me, "Datenbank existiert nicht.", "Konfigurationsfehler")
+                    Exit Sub
+                End Try
                 Dim datareader2 As MySql.Data.MySqlClient.MySqlDataReader
                 datareader2 = SQLcmd2.ExecuteReader
 
                 If datareader2.Read Then
                     SQLConnection2.Close()
-                    cmdText = "UPDATE Benutzerverwaltung SET Passwort=@NeuesPasswort WHERE UPPER(Benutzername) = @Benutzername AND UPPER(Passwort) = @Passwort AND LKZ='N'"
+                    cmdText = "UPDATE Benutzerverwaltung SET Passwort=@NeuesPasswort WHERE UPPER(Benutzername) = @Benutzername AND BINARY Passwort = @Passwort AND LKZ='N'"
                     SQLConnection2 = New MySql.Data.MySqlClient.MySqlConnection(Replace(Replace(Replace(Replace(ConfigurationManager.AppSettings("MySQLDB"), "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser))
                     SQLConnection2.Open()                                   ' Connection zur Datenbank aufbauen
                     SQLcmd2 = New MySql.Data.MySqlClient.MySqlCommand(cmdText, SQLConnection2)
                     SQLcmd2.Parameters.AddWithValue("@NeuesPasswort", VTextBox1.Text)
                     SQLcmd2.Parameters.AddWithValue("@Benutzername", UCase(LoginForm1.VTextBox1.Text))
-                    SQLcmd2.Parameters.AddWithValue("@Passwort", UCase(altes_PW.Text))
+                    SQLcmd2.Parameters.AddWithValue("@Passwort", altes_PW.Text)
                     Try
                         SQLcmd2.ExecuteNonQuery()
-                    Catch ex As System.Data.SqlClient.SqlException
+                    Catch ex As MySql.Data.MySqlClient.MySqlException
                         RadMessageBox.Show(Me, ex.ErrorCode & ": " & ex.Message & " SQL: " & cmdText, "Fehler")
+                        SQLConnection2.Close()
+                        Exit Sub
                     End Try
                     SQLcmd2 = Nothing
                     SQLConnection2.Close()
@@ -134,9 +148,11 @@ Public Class Passwort
 
                     m_ReturnText = ""       ' reset the returntext
                     m_ReturnText2 = ""       ' reset the returntext
+                    DialogResult = Windows.Forms.DialogResult.OK
                     RadMessageBox.Show(Me, "Das Kennwort wurde geändert!", "Information")
                     Me.Close()
                 Else
+                    SQLConnection2.Close()
                     RadMessageBox.Show(Me, "Das alte Kennwort stimmt nicht mit dem Benutzernamen überein!", "Fehler")
                 End If
             Else

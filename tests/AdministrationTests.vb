@@ -2,10 +2,8 @@ Imports Doc2Archiv
 
 Public Class AdministrationTests
 
-    Private Shared ReadOnly InitialPassword As String = "Archiv$" & Year(Now) & "#"
-
     <Fact>
-    Public Sub Users_AdminAddsAUserWithTheInitialPassword_AndSavesEditedFlags()
+    Public Sub Users_AdminAddsAUserWithARandomInitialPassword_AndSavesEditedFlags()
         Dim store = Archive.Create()
         Dim listed As String() = Nothing
         Dim run = Ui.Run(Sub(u)
@@ -28,9 +26,11 @@ Public Class AdministrationTests
                              End Using
                          End Sub)
         Assert.Equal({"admin", "Schmidt"}, listed)
-        Assert.Equal({"Das Initialpasswort für den Benutzer 'Schmidt' lautet: '" & InitialPassword & "'", "Ihre Änderung wurde gespeichert!"}, run.Messages)
+        Dim initialPassword = Text.RegularExpressions.Regex.Match(run.Messages(0), "^Das Initialpasswort für den Benutzer 'Schmidt' lautet: '([A-Za-z0-9+/]{12})'$").Groups(1).Value
+        Assert.NotEqual("", initialPassword)
+        Assert.Equal("Ihre Änderung wurde gespeichert!", run.Messages(1))
         Dim saved = store.Query("SELECT Passwort, Administrator, Gast, LKZ FROM Benutzerverwaltung WHERE Benutzername='Schmidt'").Rows(0)
-        Assert.Equal({InitialPassword, "True", "False", "N"}, saved.ItemArray.Select(Function(v) v.ToString()).ToArray())
+        Assert.Equal({initialPassword, "True", "False", "N"}, saved.ItemArray.Select(Function(v) v.ToString()).ToArray())
     End Sub
 
     <Fact>
@@ -106,19 +106,22 @@ Public Class AdministrationTests
     End Sub
 
     <Fact>
-    Public Sub Restrictions_NeedUserAndArea_AreAddedAndSaved()
+    Public Sub Restrictions_NeedUserAndArea_AreAddedAndSaved_AndAListKeepsTheFocus()
         Dim store = Archive.Create()
         store.Query("INSERT INTO Benutzerverwaltung (Benutzername, Passwort, Administrator, Mitarbeiter, Gast, LKZ) VALUES ('gast', 'Gast#1', 0, 0, 1, 'N');" &
                     "INSERT INTO Bereiche (Bereich, LKZ) VALUES ('Personal', 'N'), ('Steuern', 'N')")
         Dim users As String() = Nothing
         Dim areas As String() = Nothing
         Dim shown As String() = Nothing
+        Dim focused As Boolean
         Dim run = Ui.Run(Sub(u)
                              Archive.OpenSettings(u, "admin", "Archiv",
                                               Sub(settings)
                                                   settings.RadPageView1.SelectedPage = settings.RadPageViewPage4
                                                   users = Archive.Texts(settings.RadDropDownList1)
                                                   areas = Archive.Texts(settings.RadDropDownList2)
+                                                  settings.RadDropDownList1.Focus()
+                                                  focused = settings.RadDropDownList1.Focused
                                                   settings.RadButton7.PerformClick()
                                                   For Each area In {"Personal", "Steuern"}
                                                       settings.RadDropDownList1.SelectedIndex = Array.IndexOf(users, "gast")
@@ -134,6 +137,7 @@ Public Class AdministrationTests
                              End Using
                          End Sub)
         Assert.Equal({"--- Auswahl ---", "admin", "gast"}, users)
+        Assert.True(focused)
         Assert.Equal({"--- Auswahl ---", "Allgemein", "Personal", "Steuern"}, areas)
         Assert.Equal({"Bitte Benutzername und Bereich auswählen!", "Ihre Änderung wurde gespeichert!"}, run.Messages)
         Assert.Equal({"gast/Personal", "gast/Steuern"}, shown)

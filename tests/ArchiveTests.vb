@@ -41,18 +41,21 @@ Public Class ArchiveTests
     End Sub
 
     <Fact>
-    Public Sub Archive_StoresTextAndFileOfEveryFormat_AndCountsUnreadableSpreadsheets()
+    Public Sub Archive_StoresTextAndFileOfEveryFormat_AlsoOfAnOpenFile_AndCountsUnreadableSpreadsheetsAndXml()
         Dim store = Archive.Create()
         Dim files = Samples.Write(store.ScanFolder, "brief", "Rechnung Nummer 4711").ToList()
-        Dim broken = Path.Combine(store.ScanFolder, "kaputt.xlsx")
-        File.WriteAllText(broken, "keine Tabelle")
-        files.Add(broken)
+        For Each broken In {"kaputt.xlsx", "kaputt.xml"}
+            File.WriteAllText(Path.Combine(store.ScanFolder, broken), "<Tabelle>keine Tabelle</Rechnung>")
+            files.Add(Path.Combine(store.ScanFolder, broken))
+        Next
         Dim labels As String() = Nothing
         InMainWindow(Sub(u, main)
-                         ArchiveFiles(u, main, files.ToArray())
+                         Using File.Open(files(0), FileMode.Open, FileAccess.Read, FileShare.Read)
+                             ArchiveFiles(u, main, files.ToArray())
+                         End Using
                          labels = {main.RadLabel2.Text, main.RadLabel4.Text}
                      End Sub)
-        Assert.Equal({"8 Datei(en) verarbeitet/archiviert (XLS-Fehler: 1)", "8 archivierte Datei(en)"}, labels)
+        Assert.Equal({"8 Datei(en) verarbeitet/archiviert (XLS-Fehler: 2)", "8 archivierte Datei(en)"}, labels)
         Dim rows = store.Query("SELECT Dateiname, Docgruppe, Ordnerdatum, Inhalt, Docbinary FROM Archiv JOIN Dokumente ON Dokumente.id = Archiv.docid ORDER BY Archiv.id").Rows.Cast(Of DataRow).ToList()
         Assert.Equal(files.Take(8).Select(Function(f) Path.GetFileName(f)), rows.Select(Function(r) r("Dateiname").ToString()))
         For Each row In rows
@@ -66,13 +69,21 @@ Public Class ArchiveTests
     End Sub
 
     <Fact>
-    Public Sub Spreadsheets_GiveDatesAsDatesAndSmallNumbersAsNumbers()
+    Public Sub Spreadsheets_GiveDatesAsDatesSmallNumbersAsNumbersAndFormulasAsTheirResults()
         Dim store = Archive.Create()
-        Dim files = Samples.Write(store.ScanFolder, "tabelle", "Umsatz")
-        InMainWindow(Sub(u, main) ArchiveFiles(u, main, files.Where(Function(f) f.Contains(".xls")).ToArray()))
-        For Each content In store.Query("SELECT Inhalt FROM Archiv").Rows.Cast(Of DataRow).Select(Function(r) Encoding.UTF8.GetString(CType(r(0), Byte())))
-            Assert.Equal("UMSATZ 15.03.2026 0,5", content)
-        Next
+        Dim files = Samples.Write(store.ScanFolder, "tabelle", "Umsatz").Where(Function(f) f.Contains(".xls")).ToList()
+        Dim book As New NPOI.XSSF.UserModel.XSSFWorkbook
+        Dim row = book.CreateSheet("Tabelle1").CreateRow(0)
+        row.CreateCell(0).SetCellValue("Netto")
+        row.CreateCell(1).SetCellFormula("A1&""betrag""")
+        row.GetCell(1).SetCellValue("Nettobetrag")
+        files.Add(Path.Combine(store.ScanFolder, "formel.xlsx"))
+        Using output = File.Create(files(2))
+            book.Write(output)
+        End Using
+        InMainWindow(Sub(u, main) ArchiveFiles(u, main, files.ToArray()))
+        Assert.Equal({"UMSATZ 15.03.2026 0,5", "UMSATZ 15.03.2026 0,5", "NETTO NETTOBETRAG"},
+                     store.Query("SELECT Inhalt FROM Archiv ORDER BY id").Rows.Cast(Of DataRow).Select(Function(r) Encoding.UTF8.GetString(CType(r(0), Byte()))))
     End Sub
 
     <Fact>
@@ -132,7 +143,7 @@ Public Class ArchiveTests
                          ArchiveFiles(u, main, {third(0)}, area:=2)
                          main.RadPageView1.SelectedPage = main.RadPageViewPage2
                          main.RadDropDownList8.SelectedIndex = 0
-                         For Each terms In {"mahnung   steuerbescheid", "4711 steuerbescheid"}
+                         For Each terms In {" mahnung   steuerbescheid", "4711 steuerbescheid"}
                              main.RadTextBox4.Text = terms
                              main.RadButton1.PerformClick()
                              found.Add(Archive.Column(main.RadGridView1, "Dateiname").OrderBy(Function(n) n).ToArray())
@@ -194,10 +205,12 @@ Public Class ArchiveTests
     End Sub
 
     <Fact>
-    Public Sub Leistungsnachweise_ArchiveEachPageAsADocument()
+    Public Sub Leistungsnachweise_ArchiveEachPageAsADocument_OverALongerPageFileOfAnEarlierRun()
         Dim store = Archive.Create()
         Dim pdf = Path.Combine(store.ScanFolder, "nachweis.pdf")
         Samples.WritePdf(pdf, False, "Nachweis Januar", "Nachweis Februar")
+        Dim earlier = Path.Combine(store.Settings, "Doc2Archiv", "tmp", "nachweis-1.pdf")
+        File.WriteAllText(earlier, New String("#"c, 100000))
         InMainWindow(Sub(u, main)
                          main.RadCheckBox1.Checked = True
                          ArchiveFiles(u, main, {pdf})
@@ -205,10 +218,12 @@ Public Class ArchiveTests
         Dim rows = store.Query("SELECT Inhalt, Docbinary FROM Archiv JOIN Dokumente ON Dokumente.id = Archiv.docid ORDER BY Archiv.id").Rows.Cast(Of DataRow).ToList()
         Assert.Equal({"NACHWEIS JANUAR", "NACHWEIS FEBRUAR"}, rows.Select(Function(r) Encoding.UTF8.GetString(CType(r(0), Byte()))))
         For Each row In rows
+            Assert.EndsWith("%%EOF", Encoding.ASCII.GetString(CType(row(1), Byte())).TrimEnd())
             Using page = UglyToad.PdfPig.PdfDocument.Open(CType(row(1), Byte()))
                 Assert.Equal(1, page.NumberOfPages)
             End Using
         Next
+        Assert.False(File.Exists(earlier))
     End Sub
 
     <Fact>

@@ -77,6 +77,25 @@ Public Class FolderSearchTests
     End Sub
 
     <Fact>
+    Public Sub Search_ReadsRtfAndHtmlAsDocuments_AndGoesOnPastMalformedXmlAndOpenSpreadsheets()
+        Dim folder = Ui.FreshSettings()
+        Dim files = Samples.Write(folder, "brief", "Rechnung Nummer 4711")
+        File.WriteAllText(Path.Combine(folder, "umlaut.rtf"), "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0 Gr\'f6{\b \'df}e\par}")
+        File.WriteAllText(Path.Combine(folder, "umlaut.html"), "<html><body><p>Gr&ouml;<b>&szlig;</b>e</p></body></html>")
+        File.WriteAllText(Path.Combine(folder, "kaputt.xml"), "<Rechnung><Text>Mahnung</Rechnung>")
+        Dim found As New List(Of String())
+        InFolderSearch(Sub(u, main)
+                           found.Add(Search(main, folder, "Größe"))
+                           Using xlsx = File.Open(files(6), FileMode.Open, FileAccess.Read, FileShare.Read),
+                                 xls = File.Open(files(7), FileMode.Open, FileAccess.Read, FileShare.Read)
+                               found.Add(Search(main, folder, "Nummer"))
+                           End Using
+                       End Sub)
+        Assert.Equal({"umlaut.html", "umlaut.rtf"}, found(0))
+        Assert.Equal({"brief.doc", "brief.docx", "brief.html", "brief.rtf", "brief.txt", "brief.xls", "brief.xlsx", "brief.xml"}, found(1))
+    End Sub
+
+    <Fact>
     Public Sub Stop_EndsTheWalkWithoutAList()
         Dim folder = Ui.FreshSettings()
         For i = 1 To 400

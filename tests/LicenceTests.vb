@@ -8,9 +8,9 @@ Public Class LicenceTests
 
     ''' <summary>
     ''' Starts the program as it runs when installed: from a folder named DOC2ARCHIVAPP, with the
-    ''' update host (.ci/services) offering the version given.
+    ''' update host (.ci/services) offering the version given; started in that folder or in its parent.
     ''' </summary>
-    Private Shared Function StartInstalled(version As String) As Process
+    Private Shared Function StartInstalled(version As String, Optional fromParent As Boolean = False) As Process
         Ui.FreshSettings()
         File.WriteAllText(Path.Combine(Servers, "update/wp-content/uploads/doc2archivapp_x64/Version_Doc2ArchivSetup.txt"), version)
         Dim folder = Path.Combine(Path.GetTempPath(), "d2a-" & Guid.NewGuid().ToString("N"), "DOC2ARCHIVAPP")
@@ -20,7 +20,7 @@ Public Class LicenceTests
             copy.WaitForExit()
             Assert.True(copy.ExitCode = 0, errors)
         End Using
-        Return Process.Start(New ProcessStartInfo("mono", "Doc2Archiv.exe") With {.UseShellExecute = False, .WorkingDirectory = folder})
+        Return Process.Start(New ProcessStartInfo("mono", If(fromParent, "DOC2ARCHIVAPP/", "") & "Doc2Archiv.exe") With {.UseShellExecute = False, .WorkingDirectory = If(fromParent, Path.GetDirectoryName(folder), folder)})
     End Function
 
     ''' <summary>Waits for the window whose title fits the pattern and answers it with the keys.</summary>
@@ -30,8 +30,8 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
-    Public Sub InstalledStart_OffersANewerUpdate_ThenTheExpiredDemoAsksToRegister_AndNoEndsIt()
-        Using program = StartInstalled("9.9.9.9")
+    Public Sub InstalledStart_FromAnyFolder_OffersANewerUpdate_ThenTheExpiredDemoAsksToRegister_AndNoEndsIt()
+        Using program = StartInstalled("1.1", fromParent:=True)
             Try
                 Answer("^Doc2Archiv$", "Tab space")
                 Answer("jetzt registrieren oder lizensieren", "Tab space")

@@ -46,8 +46,9 @@ Public Class LoginTests
     End Sub
 
     <Fact>
-    Public Sub PasswordChange_ChecksRepetitionAndOldPassword_ThenOnlyTheNewOneLogsIn()
+    Public Sub PasswordChange_ChecksRepetitionAndOldPasswordWithItsCase_ThenOnlyTheNewOneLogsIn()
         Dim store = Archive.Create()
+        Dim results As New List(Of DialogResult)
         Dim run = Ui.Run(Sub(u)
                              u.When(Of LoginForm1)(Sub(login)
                                                        login.VTextBox1.Text = "admin"
@@ -58,26 +59,26 @@ Public Class LoginTests
                                                      change.VTextBox1.Text = "Neu#2026"
                                                      change.VTextBox2.Text = "Neu#2027"
                                                      change.But_OK.PerformClick()
-                                                     change.altes_PW.Text = "falsch"
+                                                     change.altes_PW.Text = "ARCHIV"
                                                      change.VTextBox2.Text = "Neu#2026"
                                                      change.But_OK.PerformClick()
-                                                 End Sub)
-                             u.When(Of LoginForm1)(Sub(login) login.VButton2.PerformClick())
-                             u.When(Of Passwort)(Sub(change)
+                                                     results.Add(change.DialogResult)
                                                      change.altes_PW.Text = "Archiv"
-                                                     change.VTextBox1.Text = "Neu#2026"
-                                                     change.VTextBox2.Text = "Neu#2026"
                                                      change.But_OK.PerformClick()
+                                                     results.Add(change.DialogResult)
                                                  End Sub)
                              Archive.Login(u, "admin", "Archiv")
                              Archive.Login(u, "admin", "neu#2026")
+                             Archive.Login(u, "admin", "Neu#2026")
                              Using New Form1()
                              End Using
                          End Sub)
         Assert.Equal({"Das neue Kennwort und die Kennwort-Wiederholung sind nicht identisch oder nicht zulässig!",
                       "Das alte Kennwort stimmt nicht mit dem Benutzernamen überein!",
                       "Das Kennwort wurde geändert!",
+                      "Ungültiger Benutzername oder Passwort!",
                       "Ungültiger Benutzername oder Passwort!"}, run.Messages)
+        Assert.Equal({DialogResult.None, DialogResult.OK}, results.ToArray())
         Assert.Equal("Neu#2026", store.Scalar("SELECT Passwort FROM Benutzerverwaltung WHERE Benutzername='admin'"))
     End Sub
 

@@ -45,6 +45,32 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub BothServerTypes_AreRefusedByInitializeAndSave_AndALongScanFolderIsTaken()
+        Dim store As New Archive
+        Dim folder = IO.Path.Combine(store.ScanFolder, "Eingang", "Rechnungen")
+        Dim run = Ui.Run(Sub(u)
+                             u.When(Of LoginForm1)(Sub(login) login.RadButton2.PerformClick())
+                             u.When(Of Einstellungen)(Sub(settings)
+                                                          store.Fill(settings)
+                                                          settings.MS_SQLServer.Text = "127.0.0.1"
+                                                          settings.RadButton1.PerformClick()
+                                                          settings.RadButton2.PerformClick()
+                                                          settings.MS_SQLServer.Text = ""
+                                                          settings.Scanordner.Text = ""
+                                                          Archive.Type(settings.Scanordner, folder)
+                                                          settings.RadButton2.PerformClick()
+                                                      End Sub)
+                             u.When(Of LoginForm1)(Sub(login) login.But_OK.PerformClick())
+                             Using New Form1()
+                             End Using
+                         End Sub)
+        Assert.Equal({"Bitte nur einen Datenbankserver eingeben: SQL Server oder MariaDB!", "Bitte nur einen Datenbankserver eingeben: SQL Server oder MariaDB!"}, run.Messages.Take(2))
+        Assert.StartsWith("Ihre Datenbankparameter wurden unter ", run.Messages(2))
+        Assert.Equal(3, run.Messages.Count)
+        Assert.Equal(folder, New DBClasses().IniRead("Konfiguration", "Scanordner"))
+    End Sub
+
+    <Fact>
     Public Sub SaveAndClose_WritesTheSettings_WhichTheWindowShowsAgain()
         Dim folder = Ui.FreshSettings()
         Dim shown As String() = Nothing

@@ -104,7 +104,7 @@ Public Class GermanFileDialogsLocalizationProvider
             Case "Rename"
                 Return "Umbenennen"
             Case "Save"
-                Return "Speichen"
+                Return "Speichern"
             Case "View"
                 Return "Ansicht"
             Case "CheckThePath"
@@ -129,10 +129,9 @@ Public Class GermanFileDialogsLocalizationProvider
                 Return "Als schreibgeschützt öffnen"
             Case "ReplacementQuestion"
                 Return "Möchten Sie es ersetzen?"
-            ' Unknown ids get String.Empty here instead of the base class result, so a key missing
-            ' from this list shows as blank text in the dialog.
+            ' Unknown ids get the base class result.
             Case Else
-                Return String.Empty
+                Return MyBase.GetLocalizedString(id)
         End Select
     End Function
 

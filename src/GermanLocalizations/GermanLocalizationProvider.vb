@@ -61,7 +61,7 @@ Namespace GermanLocalizations
                 Case "PrintPreviewLabelScale" : Return "Skalierung: {0}%"
                 ' {0} is the current page and {1} the page count; both placeholders must stay, in
                 ' this order.
-                Case "PrintPreviewLabelCurrentPage" : Return "Seite {0} of {1}"
+                Case "PrintPreviewLabelCurrentPage" : Return "Seite {0} von {1}"
                 Case "PrintPreviewFormTitle" : Return "Druckvorschau"
                 Case "PrintPreviewPrintError" : Return "Fehler beim Drucken des Dokuments!"
                 Case "PrintPreviewRadioPortrait" : Return "Portrait"

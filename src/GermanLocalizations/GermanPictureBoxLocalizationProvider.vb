@@ -34,9 +34,8 @@ Public Class GermanPictureBoxLocalizationProvider
             Case "EditSvgDialogImageText" : Return "Das Tool kann SVG-Bilder nicht bearbeiten." & vbCrLf & "Möchten Sie das SVG in ein Rasterbild konvertieren und mit der Bearbeitung beginnen?"
         End Select
 
-        ' Any id not listed above returns empty text. The base provider is never called, so new
-        ' keys in Telerik show blank rather than the default wording.
-        Return String.Empty
+        ' Any id not listed above returns the base provider's default wording.
+        Return MyBase.GetLocalizedString(id)
     End Function
 End Class
 End Namespace

@@ -284,14 +284,13 @@ Namespace GermanLocalizations
                 Case "GridSettingsNoFit"
                     Return "Keine Anpassung"
                 Case "GridSettingsNoFitCentered"
-                    Return "Nicht zentrieren"
+                    Return "Keine Anpassung, zentriert"
                 Case "GridSettingsLabelPrint"
                     Return "Drucken"
-                ' Any id not listed above returns an empty string, not the English base text. A
-                ' new dialog text therefore stays blank until a Case is added for it.
+                ' Any id not listed above returns the English base text.
                 Case Else
 
-                    Return String.Empty
+                    Return MyBase.GetLocalizedString(id)
 
             End Select
 

@@ -134,9 +134,8 @@ Public Class GermanTimePickerLocalizationProvider
                 Return "Schließen"
         End Select
 
-        ' Any id not listed above gets an empty text, not the library default, so every other time
-        ' picker caption appears blank.
-        Return String.Empty
+        ' Any id not listed above gets the library default.
+        Return MyBase.GetLocalizedString(id)
     End Function
 End Class
 
