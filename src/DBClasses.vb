@@ -303,14 +303,14 @@ Public Class DBClasses
 
     Function GetTableSchema(ByVal strSQL As String) As DataTable
         Dim schemaTable As System.Data.DataTable
-        Dim myConn As System.Data.SqlClient.SqlDataReader
+        Dim myReader As System.Data.SqlClient.SqlDataReader
 
-        myConn = CreateOLEDR(strSQL)
-        schemaTable = myConn.GetSchemaTable
-        myConn.Close()
+        myReader = CreateOLEDR(strSQL)
+        schemaTable = myReader.GetSchemaTable
+        myReader.Close()
 
         'Zeiger auf Recordset freigeben
-        myConn = Nothing
+        myReader = Nothing
         Return schemaTable
     End Function
 
@@ -335,14 +335,14 @@ Public Class DBClasses
 
     Function GetTableSchemaMySQL(ByVal strSQL As String) As DataTable
         Dim schemaTable As System.Data.DataTable
-        Dim myConn As MySql.Data.MySqlClient.MySqlDataReader
+        Dim myReader As MySql.Data.MySqlClient.MySqlDataReader
 
-        myConn = CreateOLEDRMySQL(strSQL)
-        schemaTable = myConn.GetSchemaTable
-        myConn.Close()
+        myReader = CreateOLEDRMySQL(strSQL)
+        schemaTable = myReader.GetSchemaTable
+        myReader.Close()
 
         'Zeiger auf Recordset freigeben
-        myConn = Nothing
+        myReader = Nothing
         Return schemaTable
     End Function
     Function CreateOLEDRMySQL(ByVal strSQL As String) As MySql.Data.MySqlClient.MySqlDataReader
@@ -1874,14 +1874,14 @@ partx:
 
     'Verzeichnis im Applikation Daten Ordner für Inifile
     Public Function IniRead(ByRef Section As String, ByRef Key As String) As String
-        Dim strSection As New StringBuilder(500)
+        Dim strValue As New StringBuilder(500)
         Dim Ergebnis As Integer
 
         IniRead = ""
-        Ergebnis = GetPrivateProfileStringW(Section, Key, "", strSection, strSection.Capacity, IniPath)
+        Ergebnis = GetPrivateProfileStringW(Section, Key, "", strValue, strValue.Capacity, IniPath)
 
         If Ergebnis > 0 Then
-            IniRead = strSection.ToString
+            IniRead = strValue.ToString
         End If
 
     End Function

@@ -267,17 +267,17 @@ Partial Public Class Einstellungen
     End Sub
 
     Private Sub RadButton8_Click(sender As Object, e As EventArgs) Handles RadButton8.Click
-        Dim lzk As New RadTextBoxControl
-        lzk.Text = "N"
+        Dim lkz As New RadTextBoxControl
+        lkz.Text = "N"
 
         Dim Fehler As String = ""
         Dim check As String = ""
         If LoginForm1.DBtyp = "MSSQL" Then
             ' A non-empty return value means the save failed. The success message only appears
             ' when it is empty.
-            check = oDBClasses.UID_DataGridView1(Tablename4, lzk, "LKZ", dataTable4, defaultdata4, Fehler, "", "ID", defaultdata4(0, 0))
+            check = oDBClasses.UID_DataGridView1(Tablename4, lkz, "LKZ", dataTable4, defaultdata4, Fehler, "", "ID", defaultdata4(0, 0))
         Else
-            check = oDBClasses.UID_DataGridView1MySQL(Tablename4, lzk, "LKZ", dataTable4, defaultdata4, Fehler, "", "id", defaultdata4(0, 0))
+            check = oDBClasses.UID_DataGridView1MySQL(Tablename4, lkz, "LKZ", dataTable4, defaultdata4, Fehler, "", "id", defaultdata4(0, 0))
         End If
 
         If check <> "" Then

@@ -45,11 +45,11 @@ Partial Public Class Form1
     Inherits Telerik.WinControls.UI.RadForm
     Private Sub RadButton8_Click(sender As System.Object, e As System.EventArgs) Handles RadButton8.Click
         Dim inputFile As String
-        Dim xlsx As String
-        Dim ver As String
+        Dim antwort As String
+        Dim frage As String
         Dim ocrfilename As String
-        Dim folderName As String
-        Dim ang As Object
+        Dim fileName As String
+        Dim pathParts As Object
         Dim fname As String
         Dim strsql1 As String
         Dim anz As Integer = 0
@@ -61,13 +61,13 @@ Partial Public Class Form1
         Dim textProvider As Flow.FormatProviders.Txt.TxtFormatProvider = New Flow.FormatProviders.Txt.TxtFormatProvider()
 
         Dim docfilename As String
-        Dim directoryName As String
+        Dim inputPath As String
         Dim monat As String
         Dim inhalt As String
-        Dim h1 As Object() = New Object(1) {}
-        Dim version As String
+        Dim archiveMarker As Object() = New Object(1) {}
+        Dim archiveFile As String
         Dim destFilename As String
-        Dim datas As String
+        Dim zeit As String
 
         RadLabel2.Text = "0 Datei(en) verarbeitet"
         RadLabel2.Refresh()
@@ -106,7 +106,7 @@ Partial Public Class Form1
             End If
         Next
         docid = ""
-        version = ""
+        archiveFile = ""
         xlserr = 0
 
         If ficount > 0 Then
@@ -178,30 +178,30 @@ Partial Public Class Form1
                 RadLabel19.Refresh()
                 Application.DoEvents()
 
-                directoryName = inputFile
+                inputPath = inputFile
 
                 recognizedOCRText = ""
                 recognizedOCRText1 = ""
 
                 'Ordner und Datei extrahieren ************************
-                folderName = ""
-                If directoryName <> "" Then
-                    directoryName = directoryName & "\"
-                    ang = directoryName.Split("\")
-                    folderName = ang((ang.length - 2))
+                fileName = ""
+                If inputPath <> "" Then
+                    inputPath = inputPath & "\"
+                    pathParts = inputPath.Split("\")
+                    fileName = pathParts((pathParts.length - 2))
                 End If
-                LocalTestFolder = directoryName
-                monat = folderName
+                inputFolder = inputPath
+                monat = fileName
 
-                LocalTestFolder = Replace(LocalTestFolder, folderName & "\", "")
-                docfilename = System.IO.Path.Combine(LocalTestFolder, monat)
+                inputFolder = Replace(inputFolder, fileName & "\", "")
+                docfilename = System.IO.Path.Combine(inputFolder, monat)
                 fname = docfilename
-                If InStr(folderName, ".pdf") > 0 Or InStr(folderName, ".PDF") > 0 Then
+                If InStr(fileName, ".pdf") > 0 Or InStr(fileName, ".PDF") > 0 Then
                     monat = Strings.Left(monat, Len(monat) - 4)
                     If RadCheckBox1.Checked = False Then
-                        destFilename = System.IO.Path.Combine(LocalTestFolder, monat & ".pdf")
-                        version = String.Format(destFilename)
-                        Dim fileData As Byte() = getFileBytes(version)
+                        destFilename = System.IO.Path.Combine(inputFolder, monat & ".pdf")
+                        archiveFile = String.Format(destFilename)
+                        Dim fileData As Byte() = getFileBytes(archiveFile)
                         If LoginForm1.DBtyp = "MSSQL" Then
                             error_text1 = oDBClasses.DocExecSQLSQL(fileData)
                         Else
@@ -217,9 +217,9 @@ Partial Public Class Form1
                         Else
                             docid = oDBClasses.GetlastrowMySQL("Dokumente")
                         End If
-                        If subocrtest(version) = False Then
-                            h1(0) = "*** Archiv ***"
-                            subocr(version, h1, docfilename)
+                        If subocrtest(archiveFile) = False Then
+                            archiveMarker(0) = "*** Archiv ***"
+                            subocr(archiveFile, archiveMarker, docfilename)
                         Else
                             anz = 0
                             recognizedOCRText = ""
@@ -245,8 +245,8 @@ Partial Public Class Form1
                                     End Using
 
                                     recognizedOCRText1 = ""
-                                    h1(0) = "*** Archiv1 ***"
-                                    subocr(destFilename, h1, docfilename)
+                                    archiveMarker(0) = "*** Archiv1 ***"
+                                    subocr(destFilename, archiveMarker, docfilename)
                                     recognizedOCRText = recognizedOCRText & recognizedOCRText1
                                     My.Computer.FileSystem.DeleteFile(destFilename)
                                     ProgressBar3.Value1 = anz
@@ -259,14 +259,14 @@ Partial Public Class Form1
                                 docgruppe = RadDropDownList7.SelectedItem.Text
                                 If docgruppe = "--- Auswahl ---" Then docgruppe = "Allgemein"
 
-                                fname1 = "\" & version
+                                fname1 = "\" & archiveFile
                                 fndb = Split(fname1, "\")
                                 If LoginForm1.DBtyp = "MSSQL" Then
                                     strsql1 = "INSERT Archiv (Datum, Ordnerdatum, Docgruppe, Dateiname, Docid, Inhalt) VALUES('" & Now() & "','" & ordnerdatum & "','" & QuoteSqlText(docgruppe) & "','" & QuoteSqlText(Trim(fndb(fndb.length - 1))) & "'," & docid & ",'" & UCase(Replace(recognizedOCRText, "'", " ")) & "')"
                                     error_text1 = oDBClasses.ExecSQLSQL(strsql1)
                                 Else
-                                    datas = oDBClasses.Datum_english(Strings.Left(Now(), 10)) & Strings.Right(Now(), 9)
-                                    strsql1 = "INSERT Archiv (Datum, Ordnerdatum, Docgruppe, Dateiname, Docid, Inhalt) VALUES('" & datas & "','" & ordnerdatum & "','" & QuoteSqlText(docgruppe) & "','" & QuoteSqlText(Trim(fndb(fndb.length - 1))) & "'," & docid & ",'" & UCase(Replace(recognizedOCRText, "'", " ")) & "')"
+                                    zeit = oDBClasses.Datum_english(Strings.Left(Now(), 10)) & Strings.Right(Now(), 9)
+                                    strsql1 = "INSERT Archiv (Datum, Ordnerdatum, Docgruppe, Dateiname, Docid, Inhalt) VALUES('" & zeit & "','" & ordnerdatum & "','" & QuoteSqlText(docgruppe) & "','" & QuoteSqlText(Trim(fndb(fndb.length - 1))) & "'," & docid & ",'" & UCase(Replace(recognizedOCRText, "'", " ")) & "')"
                                     strsql1 = Replace(strsql1, "\", "\\")
                                     error_text1 = oDBClasses.ExecSQLSQLMySql(strsql1)
                                 End If
@@ -298,13 +298,13 @@ Partial Public Class Form1
 
                             For i2 As Integer = 0 To source2.Pages.Length - 1
                                 anz = anz + 1
-                                version = String.Format(destFilename, i2 + 1)
-                                Using writer2 As New PdfStreamWriter(File.Create(version))
+                                archiveFile = String.Format(destFilename, i2 + 1)
+                                Using writer2 As New PdfStreamWriter(File.Create(archiveFile))
                                     Dim page2 As PdfPageSource = source2.Pages(i2)
                                     writer2.WritePage(page2)
                                 End Using
 
-                                Dim fileData As Byte() = getFileBytes(version)
+                                Dim fileData As Byte() = getFileBytes(archiveFile)
                                 If LoginForm1.DBtyp = "MSSQL" Then
                                     error_text1 = oDBClasses.DocExecSQLSQL(fileData)
                                 Else
@@ -322,9 +322,9 @@ Partial Public Class Form1
                                     docid = oDBClasses.GetlastrowMySQL("Dokumente")
                                 End If
 
-                                h1(0) = "*** Archiv ***"
-                                subocr(version, h1, docfilename)
-                                My.Computer.FileSystem.DeleteFile(version)
+                                archiveMarker(0) = "*** Archiv ***"
+                                subocr(archiveFile, archiveMarker, docfilename)
+                                My.Computer.FileSystem.DeleteFile(archiveFile)
 
                                 ProgressBar3.Value1 = anz
                                 ProgressBar3.Refresh()
@@ -337,7 +337,7 @@ Partial Public Class Form1
                     End If
                 Else
                     inhalt = ""
-                    version = fname
+                    archiveFile = fname
                     If InStr(fname, ".docx") > 0 Or InStr(fname, ".DOCX") > 0 Then
                         Dim source As RadFlowDocument
                         Dim dProvider As Flow.FormatProviders.Docx.DocxFormatProvider = New Flow.FormatProviders.Docx.DocxFormatProvider()
@@ -374,22 +374,22 @@ Partial Public Class Form1
                                     Dim usedRange As CellRange = worksheet.GetUsedCellRange(New IPropertyDefinition() {CellPropertyDefinitions.ValueProperty})
                                     Dim anzzellen As Integer = (usedRange.ToIndex.RowIndex - usedRange.FromIndex.RowIndex + 1) * (usedRange.ToIndex.ColumnIndex - usedRange.FromIndex.ColumnIndex + 1)
                                     If anzzellen > 1000 Then
-                                        xlsx = ""
-                                        ver = "Achtung! Es müssen " & Trim(anzzellen.ToString) & " Zellen (> 1000) digitalisiert werden. Dieses wird sehr lange dauern. Abbrechen?"
+                                        antwort = ""
+                                        frage = "Achtung! Es müssen " & Trim(anzzellen.ToString) & " Zellen (> 1000) digitalisiert werden. Dieses wird sehr lange dauern. Abbrechen?"
                                         Dim dr As DialogResult
-                                        dr = JNInputBox.ShowDialog("Digitalisierungsabfrage", ver, "", xlsx, True)
-                                        ocrfilename = xlsx
+                                        dr = JNInputBox.ShowDialog("Digitalisierungsabfrage", frage, "", antwort, True)
+                                        ocrfilename = antwort
                                         If UCase(ocrfilename) = "J" Then
                                             xlserr = xlserr + 1
                                             GoTo Weiter
                                         End If
                                     End If
-                                    For rowIndexx As Integer = usedRange.FromIndex.RowIndex To usedRange.ToIndex.RowIndex
+                                    For rowIndex As Integer = usedRange.FromIndex.RowIndex To usedRange.ToIndex.RowIndex
 
                                         For columnIndex As Integer = usedRange.FromIndex.ColumnIndex To usedRange.ToIndex.ColumnIndex
-                                            Dim value As ICellValue = worksheet.Cells(rowIndexx, columnIndex).GetValue().Value
-                                            Dim printValue As ICellValue = worksheet.Cells(rowIndexx, columnIndex).GetValue().Value
-                                            Dim format As CellValueFormat = worksheet.Cells(rowIndexx, columnIndex).GetFormat().Value
+                                            Dim value As ICellValue = worksheet.Cells(rowIndex, columnIndex).GetValue().Value
+                                            Dim printValue As ICellValue = worksheet.Cells(rowIndex, columnIndex).GetValue().Value
+                                            Dim format As CellValueFormat = worksheet.Cells(rowIndex, columnIndex).GetFormat().Value
 
                                             If value.ValueType <> CellValueType.Text And value.ValueType <> CellValueType.Formula Then
                                                 Try
@@ -416,14 +416,14 @@ Partial Public Class Form1
 
                                                 Try
                                                     Dim cellMessage As String = printValue.GetValueAsString(format)
-                                                    Dim formulaMessage As String = printValue.GetResultValueAsString(format)
-                                                    inhalt = Trim(inhalt & " " & formulaMessage)
+                                                    Dim formulaResult As String = printValue.GetResultValueAsString(format)
+                                                    inhalt = Trim(inhalt & " " & formulaResult)
                                                 Catch ex As Exception
 
                                                 End Try
                                             End If
                                         Next columnIndex
-                                    Next rowIndexx
+                                    Next rowIndex
 
                                 Next worksheet
                             Else
@@ -444,22 +444,22 @@ Partial Public Class Form1
                                         Dim usedRange As CellRange = worksheet.GetUsedCellRange(New IPropertyDefinition() {CellPropertyDefinitions.ValueProperty})
                                         Dim anzzellen As Integer = (usedRange.ToIndex.RowIndex - usedRange.FromIndex.RowIndex + 1) * (usedRange.ToIndex.ColumnIndex - usedRange.FromIndex.ColumnIndex + 1)
                                         If anzzellen > 1000 Then
-                                            xlsx = ""
-                                            ver = "Achtung! Es müssen " & Trim(anzzellen.ToString) & " Zellen (> 1000) digitalisiert werden. Dieses wird sehr lange dauern. Abbrechen?"
+                                            antwort = ""
+                                            frage = "Achtung! Es müssen " & Trim(anzzellen.ToString) & " Zellen (> 1000) digitalisiert werden. Dieses wird sehr lange dauern. Abbrechen?"
                                             Dim dr As DialogResult
-                                            dr = JNInputBox.ShowDialog("Digitalisierungsabfrage", ver, "", xlsx, True)
-                                            ocrfilename = xlsx
+                                            dr = JNInputBox.ShowDialog("Digitalisierungsabfrage", frage, "", antwort, True)
+                                            ocrfilename = antwort
                                             If UCase(ocrfilename) = "J" Then
                                                 xlserr = xlserr + 1
                                                 GoTo Weiter
                                             End If
                                         End If
-                                        For rowIndexx As Integer = usedRange.FromIndex.RowIndex To usedRange.ToIndex.RowIndex
+                                        For rowIndex As Integer = usedRange.FromIndex.RowIndex To usedRange.ToIndex.RowIndex
 
                                             For columnIndex As Integer = usedRange.FromIndex.ColumnIndex To usedRange.ToIndex.ColumnIndex
-                                                Dim value As ICellValue = worksheet.Cells(rowIndexx, columnIndex).GetValue().Value
-                                                Dim printValue As ICellValue = worksheet.Cells(rowIndexx, columnIndex).GetValue().Value
-                                                Dim format As CellValueFormat = worksheet.Cells(rowIndexx, columnIndex).GetFormat().Value
+                                                Dim value As ICellValue = worksheet.Cells(rowIndex, columnIndex).GetValue().Value
+                                                Dim printValue As ICellValue = worksheet.Cells(rowIndex, columnIndex).GetValue().Value
+                                                Dim format As CellValueFormat = worksheet.Cells(rowIndex, columnIndex).GetFormat().Value
 
                                                 If value.ValueType <> CellValueType.Text And value.ValueType <> CellValueType.Formula Then
                                                     Try
@@ -486,14 +486,14 @@ Partial Public Class Form1
 
                                                     Try
                                                         Dim cellMessage As String = printValue.GetValueAsString(format)
-                                                        Dim formulaMessage As String = printValue.GetResultValueAsString(format)
-                                                        inhalt = Trim(inhalt & " " & formulaMessage)
+                                                        Dim formulaResult As String = printValue.GetResultValueAsString(format)
+                                                        inhalt = Trim(inhalt & " " & formulaResult)
                                                     Catch ex As Exception
 
                                                     End Try
                                                 End If
                                             Next columnIndex
-                                        Next rowIndexx
+                                        Next rowIndex
 
                                     Next worksheet
                                 Else
@@ -558,7 +558,7 @@ Partial Public Class Form1
                     End If
 
 
-                    Dim fileData2 As Byte() = getFileBytes(version)
+                    Dim fileData2 As Byte() = getFileBytes(archiveFile)
                     If LoginForm1.DBtyp = "MSSQL" Then
                         error_text1 = oDBClasses.DocExecSQLSQL(fileData2)
                     Else
@@ -580,14 +580,14 @@ Partial Public Class Form1
                     docgruppe = RadDropDownList7.SelectedItem.Text
                     If docgruppe = "--- Auswahl ---" Then docgruppe = "Allgemein"
 
-                    fname1 = "\" & version
+                    fname1 = "\" & archiveFile
                     fndb = Split(fname1, "\")
                     If LoginForm1.DBtyp = "MSSQL" Then
                         strsql1 = "INSERT Archiv (Datum, Ordnerdatum, Docgruppe, Dateiname, Docid, Inhalt) VALUES('" & Now() & "','" & ordnerdatum & "','" & QuoteSqlText(docgruppe) & "','" & QuoteSqlText(Trim(fndb(fndb.length - 1))) & "'," & docid & ",'" & UCase(Replace(inhalt, "'", " ")) & "')"
                         error_text1 = oDBClasses.ExecSQLSQL(strsql1)
                     Else
-                        datas = oDBClasses.Datum_english(Strings.Left(Now(), 10)) & Strings.Right(Now(), 9)
-                        strsql1 = "INSERT Archiv (Datum, Ordnerdatum, Docgruppe, Dateiname, docid, Inhalt) VALUES('" & datas & "','" & ordnerdatum & "','" & QuoteSqlText(docgruppe) & "','" & QuoteSqlText(Trim(fndb(fndb.length - 1))) & "'," & docid & ",'" & UCase(Replace(inhalt, "'", " ")) & "')"
+                        zeit = oDBClasses.Datum_english(Strings.Left(Now(), 10)) & Strings.Right(Now(), 9)
+                        strsql1 = "INSERT Archiv (Datum, Ordnerdatum, Docgruppe, Dateiname, docid, Inhalt) VALUES('" & zeit & "','" & ordnerdatum & "','" & QuoteSqlText(docgruppe) & "','" & QuoteSqlText(Trim(fndb(fndb.length - 1))) & "'," & docid & ",'" & UCase(Replace(inhalt, "'", " ")) & "')"
                         strsql1 = Replace(strsql1, "\", "\\")
                         error_text1 = oDBClasses.ExecSQLSQLMySql(strsql1)
                     End If

@@ -52,17 +52,17 @@ Partial Public Class Form1
 
         Dim i, j As Integer
         Dim f, dd As String
-        Dim folders As New List(Of String)()
+        Dim files As New List(Of String)()
 
-        'Ordnerliste erzeugen
+        'Dateiliste erzeugen
         If RadTextBox1.Text <> "" Then
-            folders = getAllFiles(RadTextBox1.Text)
+            files = getAllFiles(RadTextBox1.Text)
         Else
             RadMessageBox.Show(Me, "Bitte Ordner auswählen!", "Fehler")
             Exit Sub
         End If
         ' Each file is listed at most once, so there is room for every file of the folder.
-        ReDim dateiname_ok(folders.Count)
+        ReDim dateiname_ok(files.Count)
         If RadTextBox5.Text = "" Then
                 RadMessageBox.Show(Me, "Bitte Suchbegriff(e) eingeben!", "Fehler")
             Else
@@ -80,7 +80,7 @@ Partial Public Class Form1
             RadLabel16.Visible = False
 
             ProgressBar2.Minimum = 0
-            ProgressBar2.Maximum = folders.Count
+            ProgressBar2.Maximum = files.Count
             ProgressBar2.Step = 1
             ProgressBar2.Value1 = 1
             ProgressBar2.Refresh()
@@ -95,11 +95,11 @@ Partial Public Class Form1
             RadLabel24.Refresh()
             System.Windows.Forms.Application.DoEvents()
 
-            RadLabel11.Text = "0 Datei(en) von " & folders.Count & " verarbeitet"
+            RadLabel11.Text = "0 Datei(en) von " & files.Count & " verarbeitet"
             RadLabel11.Refresh()
 
 
-            Dim data As Object
+            Dim terms As Object
             Dim find As Boolean
             Dim table = New DataTable
 
@@ -117,11 +117,11 @@ Partial Public Class Form1
                 findstring = Replace(Replace(Replace(UCase(RadTextBox5.Text), "    ", " "), "   ", " "), "  ", " ")
                 ' The appended space leaves an empty last element, e.g. "foo bar" gives {"FOO",
                 ' "BAR", ""}. Repeated spaces add more empty elements.
-                data = Split(UCase(RadTextBox5.Text) & " ", " ")
+                terms = Split(UCase(RadTextBox5.Text) & " ", " ")
 
                 'OCR ausführen
                 'einzeln aufrufen
-                For Each elem In folders
+                For Each elem In files
 
 
                     ' Sstop is reset to 0 when the search starts and checked once per file. A
@@ -156,7 +156,7 @@ Partial Public Class Form1
                         ' call. Otherwise each page is copied into its own temporary PDF and OCRed
                         ' separately.
                         If subocrtest(elem) = False Then
-                            subocr(elem, data, elem)
+                            subocr(elem, terms, elem)
                             find = find1
                             If find = True Then
                                 i = i + 1
@@ -199,7 +199,7 @@ Partial Public Class Form1
                                     ' page's File.OpenWrite starts from an empty file. OpenWrite
                                     ' does not truncate an existing file.
                                     find1 = False
-                                    subocr(f, data, elem)
+                                    subocr(f, terms, elem)
                                     My.Computer.FileSystem.DeleteFile(f)
                                     find = find1
                                     If find = True Then
@@ -261,13 +261,13 @@ Partial Public Class Form1
 
                         ' A file matches as soon as one term is found anywhere in the cell values,
                         ' ignoring case.
-                        For ii = 0 To data.length - 1
-                            If Trim(data(ii)) = "" Then Continue For
+                        For ii = 0 To terms.length - 1
+                            If Trim(terms(ii)) = "" Then Continue For
                             Dim findOptions As Telerik.Windows.Documents.Spreadsheet.Model.FindOptions = New Telerik.Windows.Documents.Spreadsheet.Model.FindOptions With {
                          .FindBy = FindBy.Rows,
                          .FindIn = FindInContentType.Values,
                          .MatchCase = False,
-                         .FindWhat = Trim(data(ii)),
+                         .FindWhat = Trim(terms(ii)),
                          .FindWithin = FindWithin.Workbook
                      }
 
@@ -298,13 +298,13 @@ Zweiter:
 
                         End Using
 
-                        For ii = 0 To data.length - 1
-                            If Trim(data(ii)) = "" Then Continue For
+                        For ii = 0 To terms.length - 1
+                            If Trim(terms(ii)) = "" Then Continue For
                             Dim findOptions As Telerik.Windows.Documents.Spreadsheet.Model.FindOptions = New Telerik.Windows.Documents.Spreadsheet.Model.FindOptions With {
                         .FindBy = FindBy.Rows,
                         .FindIn = FindInContentType.Values,
                         .MatchCase = False,
-                        .FindWhat = Trim(data(ii)),
+                        .FindWhat = Trim(terms(ii)),
                         .FindWithin = FindWithin.Workbook
                         }
 
@@ -363,11 +363,11 @@ Zweiter2:
                                 ' Only nodes with a non-blank value are checked: text, attributes and
                                 ' the like.
                                 If Trim(RDR.Value) <> "" Then
-                                    For m = 0 To data.length - 1
+                                    For m = 0 To terms.length - 1
                                         ' Skips the empty elements left by Split. The match is a
                                         ' case-insensitive substring test, so "ARCH" also hits
                                         ' "ARCHIV".
-                                        If Trim(data(m)) <> "" And Strings.InStr(Strings.UCase(Strings.Trim(RDR.Value)), UCase(data(m))) > 0 Then
+                                        If Trim(terms(m)) <> "" And Strings.InStr(Strings.UCase(Strings.Trim(RDR.Value)), UCase(terms(m))) > 0 Then
                                             found = True
                                             ' The first hit ends reading; the reader is closed in both
                                             ' cases.
@@ -414,7 +414,7 @@ NextP:
                     ProgressBar2.Refresh()
                     System.Windows.Forms.Application.DoEvents()
 
-                    RadLabel11.Text = j & " Datei(en) von " & folders.Count & " verarbeitet"
+                    RadLabel11.Text = j & " Datei(en) von " & files.Count & " verarbeitet"
                     RadLabel11.Refresh()
 
                 Next

@@ -101,7 +101,7 @@ Partial Public Class Form1
         LocalizationProvider(Of DataFilterLocalizationProvider).CurrentProvider = New GermanDataFilterLocalizationProvider
         LocalizationProvider(Of CalendarLocalizationProvider).CurrentProvider = New GermanCalendarLocalizationProvider
         LocalizationProvider(Of RadPictureBoxLocalizationProvider).CurrentProvider = New GermanPictureBoxLocalizationProvider
-        LocalizationProvider(Of Telerik.WinControls.UI.Localization.PdfViewerLocalizationProvider).CurrentProvider = New GermanLocalizationProvider
+        LocalizationProvider(Of Telerik.WinControls.UI.Localization.PdfViewerLocalizationProvider).CurrentProvider = New GermanPdfViewerLocalizationProvider
         RadButton1.ButtonElement.Shape = New RoundRectShape(5)
         RadButton2.ButtonElement.Shape = New RoundRectShape(5)
         RadButton6.ButtonElement.Shape = New RoundRectShape(5)

@@ -33,17 +33,17 @@ Partial Public Class Form1
             Exit Function
         End If
 
-        Dim CurrDirStr As String = ""
+        Dim BatchText As String = ""
         Dim CurrentDir As String = System.IO.Directory.GetCurrentDirectory
-        CurrDirStr &= "@echo off" & vbCrLf
-        CurrDirStr &= "ping localhost -n 3" & vbCrLf
-        CurrDirStr &= "C:\WINDOWS\system32\msiexec.exe /x {A755CB9E-9D8F-42EB-BA83-F131DB6A4162} /qr " & vbCrLf
-        CurrDirStr &= "C:\WINDOWS\system32\msiexec.exe /i """ & URLPath & """ /qr" & vbCrLf
-        CurrDirStr &= "cd """ & CurrentDir & """" & vbCrLf
-        CurrDirStr &= "start """" " & System.Environment.CommandLine & vbCrLf
+        BatchText &= "@echo off" & vbCrLf
+        BatchText &= "ping localhost -n 3" & vbCrLf
+        BatchText &= "C:\WINDOWS\system32\msiexec.exe /x {A755CB9E-9D8F-42EB-BA83-F131DB6A4162} /qr " & vbCrLf
+        BatchText &= "C:\WINDOWS\system32\msiexec.exe /i """ & URLPath & """ /qr" & vbCrLf
+        BatchText &= "cd """ & CurrentDir & """" & vbCrLf
+        BatchText &= "start """" " & System.Environment.CommandLine & vbCrLf
         Dim bfile As System.IO.StreamWriter
         bfile = New StreamWriter(UpdateBatch)
-        bfile.Write(CurrDirStr)
+        bfile.Write(BatchText)
         bfile.Close()
         Dim startInfo As New System.Diagnostics.ProcessStartInfo
         startInfo.FileName = UpdateBatch

@@ -48,7 +48,7 @@ Partial Public Class Form1
     Dim Servername1 As String
     Dim path1 As String
     Dim error_text1 As String
-    Dim LocalTestFolder As String
+    Dim inputFolder As String
 
     Public Servername As String
     Public Loginname As String

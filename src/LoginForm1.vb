@@ -449,7 +449,7 @@ Public Class LoginForm1
         Dim objConnection As SqlConnection
         Dim objConnectionMySql As MySqlConnection
 
-        Dim dtblprodukte As New System.Data.DataTable
+        Dim dtblBenutzer As New System.Data.DataTable
 
         If Archivfunktion = True Then
 
@@ -474,16 +474,16 @@ Public Class LoginForm1
                 SQL = "SELECT * FROM [" & DBArchivName & "].[dbo].[Benutzerverwaltung] WHERE UPPER(Benutzername) = '" & Replace(UCase(VTextBox1.Text), "'", "''") & "' AND Passwort COLLATE Latin1_General_CS_AS = '" & Replace(VTextBox2.Text, "'", "''") & "' AND LKZ='N'"
                 Errmsg = ""
 
-                oDBClasses.Load_Tabledata(SQL, dtblprodukte, objConnection, Errmsg)
-                If dtblprodukte.Rows.Count = 0 Then
+                oDBClasses.Load_Tabledata(SQL, dtblBenutzer, objConnection, Errmsg)
+                If dtblBenutzer.Rows.Count = 0 Then
                     RadMessageBox.Show("Ungültiger Benutzername oder Passwort!", "Fehler")   '## 2019-01-15
-                    dtblprodukte = Nothing
+                    dtblBenutzer = Nothing
                     objConnection.Close()
                     Cursor = Cursors.Default
                     Return
                 End If
-                If DBtyp = "MSSQL" Then UserID = dtblprodukte.Rows(0).Item("ID").ToString Else UserID = dtblprodukte.Rows(0).Item("id").ToString
-                dtblprodukte = Nothing
+                If DBtyp = "MSSQL" Then UserID = dtblBenutzer.Rows(0).Item("ID").ToString Else UserID = dtblBenutzer.Rows(0).Item("id").ToString
+                dtblBenutzer = Nothing
                 objConnection.Close()
                 Cursor = Cursors.WaitCursor
 
@@ -510,16 +510,16 @@ Public Class LoginForm1
                 SQL = "SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = '" & MySqlHelper.EscapeString(UCase(VTextBox1.Text)) & "' AND BINARY Passwort = '" & MySqlHelper.EscapeString(VTextBox2.Text) & "' AND LKZ='N'"
                 Errmsg = ""
 
-                oDBClasses.Load_TabledataMySql(SQL, dtblprodukte, objConnectionMySql, Errmsg)
-                If dtblprodukte.Rows.Count = 0 Then
+                oDBClasses.Load_TabledataMySql(SQL, dtblBenutzer, objConnectionMySql, Errmsg)
+                If dtblBenutzer.Rows.Count = 0 Then
                     RadMessageBox.Show("Ungültiger Benutzername oder Passwort!", "Fehler")   '## 2019-01-15
-                    dtblprodukte = Nothing
+                    dtblBenutzer = Nothing
                     objConnectionMySql.Close()
                     Cursor = Cursors.Default
                     Return
                 End If
-                If DBtyp = "MSSQL" Then UserID = dtblprodukte.Rows(0).Item("ID").ToString Else UserID = dtblprodukte.Rows(0).Item("id").ToString
-                dtblprodukte = Nothing
+                If DBtyp = "MSSQL" Then UserID = dtblBenutzer.Rows(0).Item("ID").ToString Else UserID = dtblBenutzer.Rows(0).Item("id").ToString
+                dtblBenutzer = Nothing
                 objConnectionMySql.Close()
                 Cursor = Cursors.WaitCursor
 
@@ -559,7 +559,7 @@ Public Class LoginForm1
         Dim objConnection As SqlConnection
         Dim objConnectionMySql As MySqlConnection
 
-        Dim dtblprodukte As New System.Data.DataTable
+        Dim dtblBenutzer As New System.Data.DataTable
 
         If Servername <> "" And (VTextBox1.Text = "" Or VTextBox2.Text = "") Then
             RadMessageBox.Show(Me, "Bitte Admin-Benutzername und Passwort eingeben, um in die Einstellungen zu öffnen!", "Fehler")
@@ -588,29 +588,29 @@ Public Class LoginForm1
                     SQL = "SELECT * FROM [Benutzerverwaltung] WHERE UPPER(Benutzername) = '" & Replace(UCase(VTextBox1.Text), "'", "''") & "' AND Passwort COLLATE Latin1_General_CS_AS = '" & Replace(VTextBox2.Text, "'", "''") & "' AND LKZ='N'"
                     Errmsg = ""
 
-                    oDBClasses.Load_Tabledata(SQL, dtblprodukte, objConnection, Errmsg)
-                    If dtblprodukte.Rows.Count = 0 Then
+                    oDBClasses.Load_Tabledata(SQL, dtblBenutzer, objConnection, Errmsg)
+                    If dtblBenutzer.Rows.Count = 0 Then
                         RadMessageBox.Show("Ungültiger Benutzername oder Passwort!", "Fehler")   '## 2019-01-15
-                        dtblprodukte = Nothing
+                        dtblBenutzer = Nothing
                         objConnection.Close()
                         Cursor = Cursors.Default
                         Return
                     End If
 
-                    If Trim(dtblprodukte.Rows(0).Item("Administrator").ToString) <> "True" Then         '## 2019-01-15
+                    If Trim(dtblBenutzer.Rows(0).Item("Administrator").ToString) <> "True" Then         '## 2019-01-15
 
                         Cursor = Cursors.Default
 
                         '------------------------------------------------------
                         RadMessageBox.Show("Zugriff nur für Administratoren!", "Fehler")   '## 2019-01-15
                         '------------------------------------------------------
-                        dtblprodukte = Nothing
+                        dtblBenutzer = Nothing
                         objConnection.Close()
                         Return
                     End If
 
-                    If DBtyp = "MSSQL" Then UserID = dtblprodukte.Rows(0).Item("ID").ToString Else UserID = dtblprodukte.Rows(0).Item("id").ToString
-                    dtblprodukte = Nothing
+                    If DBtyp = "MSSQL" Then UserID = dtblBenutzer.Rows(0).Item("ID").ToString Else UserID = dtblBenutzer.Rows(0).Item("id").ToString
+                    dtblBenutzer = Nothing
                     objConnection.Close()
 
                     Cursor = Cursors.Default
@@ -643,29 +643,29 @@ Public Class LoginForm1
                     SQL = "SELECT * FROM Benutzerverwaltung WHERE UPPER(Benutzername) = '" & MySqlHelper.EscapeString(UCase(VTextBox1.Text)) & "' AND BINARY Passwort = '" & MySqlHelper.EscapeString(VTextBox2.Text) & "' AND LKZ='N'"
                     Errmsg = ""
 
-                    oDBClasses.Load_TabledataMySql(SQL, dtblprodukte, objConnectionMySql, Errmsg)
-                    If dtblprodukte.Rows.Count = 0 Then
+                    oDBClasses.Load_TabledataMySql(SQL, dtblBenutzer, objConnectionMySql, Errmsg)
+                    If dtblBenutzer.Rows.Count = 0 Then
                         RadMessageBox.Show("Ungültiger Benutzername oder Passwort!", "Fehler")   '## 2019-01-15
-                        dtblprodukte = Nothing
+                        dtblBenutzer = Nothing
                         objConnectionMySql.Close()
                         Cursor = Cursors.Default
                         Return
                     End If
 
-                    If Trim(dtblprodukte.Rows(0).Item("Administrator").ToString) <> "True" Then         '## 2019-01-15
+                    If Trim(dtblBenutzer.Rows(0).Item("Administrator").ToString) <> "True" Then         '## 2019-01-15
 
                         Cursor = Cursors.Default
 
                         '------------------------------------------------------
                         RadMessageBox.Show("Zugriff nur für Administratoren!", "Fehler")   '## 2019-01-15
                         '------------------------------------------------------
-                        dtblprodukte = Nothing
+                        dtblBenutzer = Nothing
                         objConnectionMySql.Close()
                         Return
                     End If
 
-                    If DBtyp = "MSSQL" Then UserID = dtblprodukte.Rows(0).Item("ID").ToString Else UserID = dtblprodukte.Rows(0).Item("id").ToString
-                    dtblprodukte = Nothing
+                    If DBtyp = "MSSQL" Then UserID = dtblBenutzer.Rows(0).Item("ID").ToString Else UserID = dtblBenutzer.Rows(0).Item("id").ToString
+                    dtblBenutzer = Nothing
                     objConnectionMySql.Close()
 
                     Archivfunktion = True

@@ -3,7 +3,7 @@ Namespace GermanLocalizations
     ''' Overrides only the ids listed below; the Telerik base provider keeps supplying every other
     ''' viewer text.
     ''' </summary>
-    Public Class GermanLocalizationProvider
+    Public Class GermanPdfViewerLocalizationProvider
         Inherits Telerik.WinControls.UI.Localization.PdfViewerLocalizationProvider
 
         ''' <summary>
