@@ -18,8 +18,6 @@ Public Class DBClasses
 
     Sub Load_Datagrid(ByVal strSQL As String, ByRef DataGridView1 As System.Windows.Forms.DataGridView, ByRef dataTable1 As DataTable, ByRef dtSet As DataSet, ByRef oleConn1 As SqlConnection, ByRef dtCmd As SqlDataAdapter, ByRef DS_Counttext As String, cbldr As SqlCommandBuilder, ByRef bSource As BindingSource)
         Dim strConn As String
-        Dim dtCmd1 As System.Data.SqlClient.SqlDataAdapter
-        Dim dtSet1 As System.Data.DataSet
         strConn = ConfigurationManager.AppSettings("ARCHIVDBConnectionString")
         strConn = Replace(Replace(Replace(Replace(strConn, "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser)
 
@@ -53,8 +51,6 @@ Public Class DBClasses
     Sub Load_RadDatagrid(ByVal strSQL As String, ByRef DataGridView1 As Telerik.WinControls.UI.RadGridView, ByRef dataTable1 As DataTable, ByRef dtSet As DataSet, ByRef oleConn1 As SqlConnection, ByRef dtCmd As SqlDataAdapter, ByRef DS_Counttext As String, cbldr As SqlCommandBuilder, ByRef bSource As BindingSource)
         Dim strConn As String
 
-        Dim dtCmd1 As System.Data.SqlClient.SqlDataAdapter
-        Dim dtSet1 As System.Data.DataSet
         strConn = ConfigurationManager.AppSettings("ARCHIVDBConnectionString")
         strConn = Replace(Replace(Replace(Replace(strConn, "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser)
 
@@ -94,7 +90,6 @@ Public Class DBClasses
         dtCmd = New System.Data.SqlClient.SqlDataAdapter(strSQL, oleConn1.ConnectionString)
         dtSet = New System.Data.DataSet
         dtCmd.Fill(dtSet)
-        dataTable1 = New DataTable
         dataTable1 = dtSet.Tables(0)
 
         DS_Counttext = dataTable1.Rows.Count.ToString + " Datensätze"
@@ -127,7 +122,6 @@ Public Class DBClasses
         dtCmd = New System.Data.SqlClient.SqlDataAdapter(strSQL, oleConn1.ConnectionString)
         dtSet = New System.Data.DataSet
         dtCmd.Fill(dtSet)
-        dataTable1 = New DataTable
         dataTable1 = dtSet.Tables(0)
 
         DS_Counttext = dataTable1.Rows.Count.ToString + " Datensätze"
@@ -672,7 +666,7 @@ Public Class DBClasses
     Function Update_Datensatz(ByVal myControls As System.Windows.Forms.Control.ControlCollection, ByVal Tabname As String, ByVal Fieldn As String(,), ByVal DSNr_Update As String, ByVal DSNr_Updatefeld As String, ByVal DSNr_Typ As Boolean, ByVal TabFieldn As String(,)) As String
         Dim c As Control
         Dim i, n, o As Integer
-        Dim value, key, DSNr, Feld, DSNr_Feld, Values As String
+        Dim value, DSNr, Feld, DSNr_Feld As String
         DSNr = ""
         DSNr_Feld = ""
         Update_Datensatz = ""
@@ -791,7 +785,7 @@ Public Class DBClasses
     Function Update_EditformDatensatz(ByVal myControls As System.Windows.Forms.Control.ControlCollection, ByVal Tabname As String, ByVal Fieldn As String(,), ByVal DSNr_Update As String, ByVal DSNr_Updatefeld As String, ByVal DSNr_Typ As Boolean, ByVal TabFieldn As String(,)) As String
         Dim c As Control
         Dim i As Integer
-        Dim value, key, Feld As String
+        Dim value, Feld As String
         Dim DSNr_Feld As String = ""
         Dim DSNr As String = ""
         Update_EditformDatensatz = ""
@@ -900,7 +894,7 @@ Public Class DBClasses
             oleConn1.Close()
 
         Catch oleDBErr As SqlException
-            MsgBox("DB-Fehler: " & oleDBErr.ErrorCode.ToString & ": " & oleDBErr.Message.ToString & " SQL= " & strSQL, , "Information")
+            MsgBox("DB-Fehler: " & oleDBErr.ErrorCode.ToString & ": " & oleDBErr.Message & " SQL= " & strSQL, , "Information")
             oleConn1.Close()
 
         End Try
@@ -969,7 +963,7 @@ Public Class DBClasses
     End Sub
 
     Function UID_DataGridView(ByVal Tablename2 As String, ByVal Abfrage_Nr As Telerik.WinControls.UI.RadTextBox, ByVal Abfrage_Datafield As String, ByVal dataTable2 As DataTable, ByVal defaultdata As String(,), ByVal DS_Counttext2 As String, ByVal Abfrage_Nr_Feldtyp As String, ByVal Autowert_Feld As String, ByVal Del_Feld As String) As String
-        Dim Mess2, Mess2a, Mess3, Mess4, Feldinhalt, DefaultValue, FieldTyp, Klause1 As String
+        Dim Mess2, Mess2a, Mess3, Mess4, Feldinhalt, DefaultValue, Klause1 As String
         Dim i, j As Integer
         Dim Rows As DataRow
         Dim Schematab As DataTable = New DataTable
@@ -1072,7 +1066,6 @@ Public Class DBClasses
         'Update_DataGridViewData : Delete
         Dim DeleteRows() As DataRow = dataTable2.Select("", "", DataViewRowState.Deleted)
         If DeleteRows.Length > 0 Then
-            Schematab = New DataTable
             Schematab = dataTable2.GetChanges(DataRowState.Deleted)
             Schematab.RejectChanges() 'Originaldaten wieder herstellen
             For Each Rows In Schematab.Rows
@@ -1090,7 +1083,7 @@ Public Class DBClasses
         If Not Mess2 = "" Or Not Mess4 = "" Or Not Mess3 = "" Then UID_DataGridView = "INSERT-Fehler: " & Mess2 & "; UPDATE-Fehler:" & Mess4 & "; DELETE_Fehler:" & Mess3
     End Function
     Function UID_DataGridView1(ByVal Tablename2 As String, ByVal Abfrage_Nr As Telerik.WinControls.UI.RadTextBoxControl, ByVal Abfrage_Datafield As String, ByVal dataTable2 As DataTable, ByVal defaultdata As String(,), ByVal DS_Counttext2 As String, ByVal Abfrage_Nr_Feldtyp As String, ByVal Autowert_Feld As String, ByVal Del_Feld As String) As String
-        Dim Mess2, Mess2a, Mess3, Mess4, Feldinhalt, DefaultValue, FieldTyp, Klause1 As String
+        Dim Mess2, Mess2a, Mess3, Mess4, Feldinhalt, DefaultValue, Klause1 As String
         Dim i, j As Integer
         Dim Rows As DataRow
         Dim Schematab As DataTable = New DataTable
@@ -1195,7 +1188,6 @@ Public Class DBClasses
         'Update_DataGridViewData : Delete
         Dim DeleteRows() As DataRow = dataTable2.Select("", "", DataViewRowState.Deleted)
         If DeleteRows.Length > 0 Then
-            Schematab = New DataTable
             Schematab = dataTable2.GetChanges(DataRowState.Deleted)
             Schematab.RejectChanges() 'Originaldaten wieder herstellen
             For Each Rows In Schematab.Rows
@@ -1216,7 +1208,7 @@ endXX:
     End Function
 
     Function UID_DataGridView1MySQL(ByVal Tablename2 As String, ByVal Abfrage_Nr As Telerik.WinControls.UI.RadTextBoxControl, ByVal Abfrage_Datafield As String, ByVal dataTable2 As DataTable, ByVal defaultdata As String(,), ByVal DS_Counttext2 As String, ByVal Abfrage_Nr_Feldtyp As String, ByVal Autowert_Feld As String, ByVal Del_Feld As String) As String
-        Dim Mess2, Mess2a, Mess3, Mess4, Feldinhalt, DefaultValue, FieldTyp, Klause1 As String
+        Dim Mess2, Mess2a, Mess3, Mess4, Feldinhalt, DefaultValue, Klause1 As String
         Dim i, j As Integer
         Dim Rows As DataRow
         Dim Schematab As DataTable = New DataTable
@@ -1319,7 +1311,6 @@ endXX:
         'Update_DataGridViewData : Delete
         Dim DeleteRows() As DataRow = dataTable2.Select("", "", DataViewRowState.Deleted)
         If DeleteRows.Length > 0 Then
-            Schematab = New DataTable
             Schematab = dataTable2.GetChanges(DataRowState.Deleted)
             Schematab.RejectChanges() 'Originaldaten wieder herstellen
             For Each Rows In Schematab.Rows
@@ -1440,7 +1431,6 @@ endXX:
         'Update_DataGridViewData : Delete
         Dim DeleteRows() As DataRow = dataTable3.Select("", "", DataViewRowState.Deleted)
         If DeleteRows.Length > 0 Then
-            Schematab = New DataTable
             Schematab = dataTable3.GetChanges(DataRowState.Deleted)
             Schematab.RejectChanges() 'Originaldaten wieder herstellen
             For Each Rows In Schematab.Rows
@@ -1489,7 +1479,7 @@ endXX:
         Dim schematab As DataTable = New DataTable
         Dim oleConn As SqlConnection = New System.Data.SqlClient.SqlConnection
         Dim oleConn1 As SqlConnection = New System.Data.SqlClient.SqlConnection
-        Dim strSQLAusdruck, Mess, DS_Counttext2 As String
+        Dim strSQLAusdruck, Mess As String
 
         Dim strConn = ConfigurationManager.AppSettings("ARCHIVDBConnectionString")
         strConn = Replace(Replace(Replace(Replace(strConn, "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser)
@@ -1573,7 +1563,6 @@ errex:
             GoTo partx
         End If
         dataTable = dataset.Tables(0)
-        Dim nlines = dataTable.Rows.Count
 
         If dataTable.Rows.Count = 0 Then
             GoTo partx
@@ -1596,7 +1585,6 @@ partx:
             GoTo partx
         End If
         dataTable = dataset.Tables(0)
-        Dim nlines = dataTable.Rows.Count
 
         If dataTable.Rows.Count = 0 Then
             GoTo partx
@@ -1619,7 +1607,6 @@ partx:
             GoTo partx
         End If
         dataTable = dataset.Tables(0)
-        Dim nlines = dataTable.Rows.Count
 
         If dataTable.Rows.Count = 0 Then
             GoTo partx
@@ -1652,7 +1639,7 @@ partx:
             oleConn.Close()
 
         Catch oleDBErr As SqlException
-            MsgBox("DB-Fehler: " & oleDBErr.ErrorCode.ToString & ": " & oleDBErr.Message.ToString, , "Information")
+            MsgBox("DB-Fehler: " & oleDBErr.ErrorCode.ToString & ": " & oleDBErr.Message, , "Information")
             oleConn.Close()
         End Try
 
@@ -1671,7 +1658,6 @@ partx:
             GoTo partx
         End If
         dataTable = dataset.Tables(0)
-        Dim nlines = dataTable.Rows.Count
 
         If dataTable.Rows.Count = 0 Then
             GoTo partx
@@ -1731,8 +1717,7 @@ partx:
         Dim strConn As String
         strConn = System.Configuration.ConfigurationManager.AppSettings("MySQLDB")
         strConn = Replace(Replace(Replace(Replace(strConn, "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser)
-        Dim MySQLcon = strConn
-        Dim oleConn As MySql.Data.MySqlClient.MySqlConnection = New MySql.Data.MySqlClient.MySqlConnection(MySQLcon)
+        Dim oleConn As MySql.Data.MySqlClient.MySqlConnection = New MySql.Data.MySqlClient.MySqlConnection(strConn)
 
         Try
             oleConn.Open()
@@ -1747,7 +1732,7 @@ partx:
             oleConn.Close()
 
         Catch oleDBErr As MySql.Data.MySqlClient.MySqlException
-            MsgBox("DB-Fehler: " & oleDBErr.ErrorCode.ToString & ": " & oleDBErr.Message.ToString, , "Information")
+            MsgBox("DB-Fehler: " & oleDBErr.ErrorCode.ToString & ": " & oleDBErr.Message, , "Information")
             oleConn.Close()
         End Try
 
@@ -1766,7 +1751,6 @@ partx:
             GoTo partx
         End If
         dataTable = dataset.Tables(0)
-        Dim nlines = dataTable.Rows.Count
 
         If dataTable.Rows.Count = 0 Then
             GoTo partx
@@ -1778,7 +1762,6 @@ partx:
 
     Sub Load_TabledataMySql(ByVal strSQL As String, ByRef dataTable1 As DataTable, ByRef oleConn1 As MySql.Data.MySqlClient.MySqlConnection, ByRef DS_Counttext As String)
         Dim strConn As String
-        Dim dtSet1 As System.Data.DataSet
         Try
             strConn = System.Configuration.ConfigurationManager.AppSettings("MySQLDB")
             strConn = Replace(Replace(Replace(Replace(strConn, "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser)
@@ -1802,7 +1785,7 @@ partx:
             oleConn1.Close()
 
         Catch oleDBErr As MySql.Data.MySqlClient.MySqlException
-            MsgBox("DB-Fehler: " & oleDBErr.ErrorCode.ToString & ": " & oleDBErr.Message.ToString & " SQL= " & strSQL, , "Information")
+            MsgBox("DB-Fehler: " & oleDBErr.ErrorCode.ToString & ": " & oleDBErr.Message & " SQL= " & strSQL, , "Information")
             oleConn1.Close()
 
         End Try
@@ -1811,8 +1794,6 @@ partx:
 
     Sub Load_RadDatagridMySql(ByVal strSQL As String, ByRef DataGridView1 As Telerik.WinControls.UI.RadGridView, ByRef dataTable1 As DataTable, ByRef dtSet As DataSet, ByRef oleConn1 As MySql.Data.MySqlClient.MySqlConnection, ByRef dtCmd As MySql.Data.MySqlClient.MySqlDataAdapter, ByRef DS_Counttext As String, cbldr As MySql.Data.MySqlClient.MySqlCommandBuilder, ByRef bSource As BindingSource)
         Dim strConn As String
-        Dim dtCmd1 As MySql.Data.MySqlClient.MySqlDataAdapter
-        Dim dtSet1 As System.Data.DataSet
         strConn = System.Configuration.ConfigurationManager.AppSettings("MySQLDB")
         strConn = Replace(Replace(Replace(Replace(strConn, "XXX", LoginForm1.Servername), "YYY", LoginForm1.DBArchivName), "ZZZ", LoginForm1.Port), "PPP", LoginForm1.PWArchivuser)
         oleConn1 = New MySql.Data.MySqlClient.MySqlConnection(strConn)
@@ -1889,9 +1870,7 @@ partx:
     Public Sub IniWrite(ByRef Section As String, ByRef Key As String, ByRef Value As String)
 
         Try
-            Dim lngResult As Long
-
-            lngResult = WritePrivateProfileStringA(Section, Key, Value, IniPath)
+            WritePrivateProfileStringA(Section, Key, Value, IniPath)
         Catch ex As Exception
             Telerik.WinControls.RadMessageBox.Show(ex.ToString, "Fehler")
         End Try

@@ -108,7 +108,7 @@ Partial Public Class Einstellungen
                     Frage = "Ihre Datenbank ist bereits vorhanden. Setzen Sie sich mit dem Systemadministrator ín Verbindung oder speichern Sie diese Einstellungen."
                     ' Only the text written back into Inp is evaluated; the DialogResult is
                     ' ignored.
-                    Dim DE As DialogResult = JNInputBox.ShowDialog("Einstellungen speichern", Frage, "", Inp, True)
+                    JNInputBox.ShowDialog("Einstellungen speichern", Frage, "", Inp, True)
                     oJN = Inp
 
                     ' UCase makes "j" count as well; any other answer skips saving.
@@ -152,7 +152,7 @@ Partial Public Class Einstellungen
                     Inp = ""
 
                     Frage = "Ihre Datenbank ist bereits vorhanden. Setzen Sie sich mit dem Systemadministrator ín Verbindung oder speichern Sie diese Einstellungen."
-                    Dim DE As DialogResult = JNInputBox.ShowDialog("Einstellungen speichern?", Frage, "", Inp, True)
+                    JNInputBox.ShowDialog("Einstellungen speichern?", Frage, "", Inp, True)
                     oJN = Inp
 
                     If UCase(oJN) = "J" Then
@@ -172,7 +172,7 @@ Partial Public Class Einstellungen
         Inp = ""
 
         Frage = "Archivdatenbank initialisieren?"
-        Dim DE2 As DialogResult = JNInputBox.ShowDialog("Datenbankinitialisierung", Frage, "", Inp, True)
+        JNInputBox.ShowDialog("Datenbankinitialisierung", Frage, "", Inp, True)
         oJN = Inp
 
         ' Everything other than "J" or "j", including an empty answer, counts as declining.

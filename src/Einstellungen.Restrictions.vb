@@ -40,7 +40,6 @@ Partial Public Class Einstellungen
 
                 dsListe = New DataSet
                 daListe.Fill(dsListe)
-                dtListe = New DataTable
                 dtListe = dsListe.Tables(0)
 
                 Dim models = New List(Of Item)()
@@ -77,7 +76,6 @@ Partial Public Class Einstellungen
 
                 dsListe = New DataSet
                 daListe.Fill(dsListe)
-                dtListe = New DataTable
                 dtListe = dsListe.Tables(0)
 
                 Dim models = New List(Of Item)()
@@ -109,7 +107,6 @@ Partial Public Class Einstellungen
 
                 dsListe = New DataSet
                 daListeMy.Fill(dsListe)
-                dtListe = New DataTable
                 dtListe = dsListe.Tables(0)
 
                 Dim models = New List(Of Item)()
@@ -139,7 +136,6 @@ Partial Public Class Einstellungen
 
                 dsListe = New DataSet
                 daListeMy.Fill(dsListe)
-                dtListe = New DataTable
                 dtListe = dsListe.Tables(0)
 
                 Dim models = New List(Of Item)()

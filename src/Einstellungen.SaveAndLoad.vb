@@ -144,7 +144,6 @@ Partial Public Class Einstellungen
         Else
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             ' An empty entry is not rejected and is inserted as an empty area name.
-            Dim newvalue As String = strValue
             strErr = ""
 
             ' The branch follows the type chosen at login, not the fields on this form. New areas
@@ -153,12 +152,12 @@ Partial Public Class Einstellungen
             If LoginForm1.DBtyp = "MSSQL" Then
                 ' Doubled single quotes keep an apostrophe in the area name inside the T-SQL
                 ' literal.
-                strSQL3 = "INSERT INTO " & Tablename3 & " (Bereich,LKZ) VALUES ('" & Replace(newvalue, "'", "''") & "','N')"
+                strSQL3 = "INSERT INTO " & Tablename3 & " (Bereich,LKZ) VALUES ('" & Replace(strValue, "'", "''") & "','N')"
                 strErr = oDBClasses.ExecSQLSQL(strSQL3)
             Else
                 ' MariaDB treats a backslash inside a string literal as an escape character by
                 ' default, so it is doubled in addition to the single quotes.
-                strSQL3 = "INSERT INTO " & Tablename3 & " (Bereich,LKZ) VALUES ('" & Replace(Replace(newvalue, "\", "\\"), "'", "''") & "','N')"
+                strSQL3 = "INSERT INTO " & Tablename3 & " (Bereich,LKZ) VALUES ('" & Replace(Replace(strValue, "\", "\\"), "'", "''") & "','N')"
                 strErr = oDBClasses.ExecSQLSQLMySql(strSQL3)
             End If
 

@@ -37,15 +37,13 @@ Partial Public Class Einstellungen
     End Sub
 
     Private Sub RadButton3_Click(sender As Object, e As EventArgs) Handles RadButton3.Click
-        Dim userid As String = ""
         Dim Prompt As String
         Dim Message As String
         Dim DialogResult As System.Windows.Forms.DialogResult
-        Dim NewBenutzername As String
+        Dim NewBenutzername As String = ""
         Dim PW As String = ""
         Prompt = "Bitte geben Sie einen neuen Benutzernamen ein:"
-        DialogResult = InputBox.ShowDialog("Benutzername", Prompt, userid, userid, True)
-        NewBenutzername = userid
+        DialogResult = InputBox.ShowDialog("Benutzername", Prompt, NewBenutzername, NewBenutzername, True)
         If DialogResult = System.Windows.Forms.DialogResult.Cancel Then
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Exit Sub

@@ -47,7 +47,6 @@ Partial Public Class Form1
         Dim inputFile As String
         Dim antwort As String
         Dim frage As String
-        Dim ocrfilename As String
         Dim fileName As String
         Dim pathParts As Object
         Dim fname As String
@@ -98,8 +97,7 @@ Partial Public Class Form1
             End If
             If existitem <> "" Then
                 appendTxt = ""
-                Dim dr As DialogResult
-                dr = JNInputBox.ShowDialog("Trotzdem fortfahren?", "Für '" & files1(x) & "' gibt es bereits eine Archivierung mit ähnlichem Namen '" & existitem & "'. Fortfahren?", "", appendTxt, True)
+                JNInputBox.ShowDialog("Trotzdem fortfahren?", "Für '" & files1(x) & "' gibt es bereits eine Archivierung mit ähnlichem Namen '" & existitem & "'. Fortfahren?", "", appendTxt, True)
                 If appendTxt <> "J" Then
                     Exit Sub
                 End If
@@ -376,10 +374,8 @@ Partial Public Class Form1
                                     If anzzellen > 1000 Then
                                         antwort = ""
                                         frage = "Achtung! Es müssen " & Trim(anzzellen.ToString) & " Zellen (> 1000) digitalisiert werden. Dieses wird sehr lange dauern. Abbrechen?"
-                                        Dim dr As DialogResult
-                                        dr = JNInputBox.ShowDialog("Digitalisierungsabfrage", frage, "", antwort, True)
-                                        ocrfilename = antwort
-                                        If UCase(ocrfilename) = "J" Then
+                                        JNInputBox.ShowDialog("Digitalisierungsabfrage", frage, "", antwort, True)
+                                        If UCase(antwort) = "J" Then
                                             xlserr = xlserr + 1
                                             GoTo Weiter
                                         End If
@@ -388,12 +384,11 @@ Partial Public Class Form1
 
                                         For columnIndex As Integer = usedRange.FromIndex.ColumnIndex To usedRange.ToIndex.ColumnIndex
                                             Dim value As ICellValue = worksheet.Cells(rowIndex, columnIndex).GetValue().Value
-                                            Dim printValue As ICellValue = worksheet.Cells(rowIndex, columnIndex).GetValue().Value
                                             Dim format As CellValueFormat = worksheet.Cells(rowIndex, columnIndex).GetFormat().Value
 
                                             If value.ValueType <> CellValueType.Text And value.ValueType <> CellValueType.Formula Then
                                                 Try
-                                                    Dim db As Double = Convert.ToDouble(printValue.RawValue)
+                                                    Dim db As Double = Convert.ToDouble(value.RawValue)
                                                     Dim dt As DateTime? = FormatHelper.ConvertDoubleToDateTime(db)
                                                     Dim dt2 As DateTime? = dt.Value.Date
                                                     If dt2 > CDate("01.01.1900") Then
@@ -407,7 +402,7 @@ Partial Public Class Form1
                                                 End Try
 
                                                 Try
-                                                    Dim text As String = printValue.GetValueAsString(format)
+                                                    Dim text As String = value.GetValueAsString(format)
                                                     inhalt = Trim(inhalt & " " & text)
                                                 Catch ex As Exception
 
@@ -415,8 +410,7 @@ Partial Public Class Form1
                                             Else
 
                                                 Try
-                                                    Dim cellMessage As String = printValue.GetValueAsString(format)
-                                                    Dim formulaResult As String = printValue.GetResultValueAsString(format)
+                                                    Dim formulaResult As String = value.GetResultValueAsString(format)
                                                     inhalt = Trim(inhalt & " " & formulaResult)
                                                 Catch ex As Exception
 
@@ -446,10 +440,8 @@ Partial Public Class Form1
                                         If anzzellen > 1000 Then
                                             antwort = ""
                                             frage = "Achtung! Es müssen " & Trim(anzzellen.ToString) & " Zellen (> 1000) digitalisiert werden. Dieses wird sehr lange dauern. Abbrechen?"
-                                            Dim dr As DialogResult
-                                            dr = JNInputBox.ShowDialog("Digitalisierungsabfrage", frage, "", antwort, True)
-                                            ocrfilename = antwort
-                                            If UCase(ocrfilename) = "J" Then
+                                            JNInputBox.ShowDialog("Digitalisierungsabfrage", frage, "", antwort, True)
+                                            If UCase(antwort) = "J" Then
                                                 xlserr = xlserr + 1
                                                 GoTo Weiter
                                             End If
@@ -458,12 +450,11 @@ Partial Public Class Form1
 
                                             For columnIndex As Integer = usedRange.FromIndex.ColumnIndex To usedRange.ToIndex.ColumnIndex
                                                 Dim value As ICellValue = worksheet.Cells(rowIndex, columnIndex).GetValue().Value
-                                                Dim printValue As ICellValue = worksheet.Cells(rowIndex, columnIndex).GetValue().Value
                                                 Dim format As CellValueFormat = worksheet.Cells(rowIndex, columnIndex).GetFormat().Value
 
                                                 If value.ValueType <> CellValueType.Text And value.ValueType <> CellValueType.Formula Then
                                                     Try
-                                                        Dim db As Double = Convert.ToDouble(printValue.RawValue)
+                                                        Dim db As Double = Convert.ToDouble(value.RawValue)
                                                         Dim dt As DateTime? = FormatHelper.ConvertDoubleToDateTime(db)
                                                         Dim dt2 As DateTime? = dt.Value.Date
                                                         If dt2 > CDate("01.01.1900") Then
@@ -477,7 +468,7 @@ Partial Public Class Form1
                                                     End Try
 
                                                     Try
-                                                        Dim text As String = printValue.GetValueAsString(format)
+                                                        Dim text As String = value.GetValueAsString(format)
                                                         inhalt = Trim(inhalt & " " & text)
                                                     Catch ex As Exception
 
@@ -485,8 +476,7 @@ Partial Public Class Form1
                                                 Else
 
                                                     Try
-                                                        Dim cellMessage As String = printValue.GetValueAsString(format)
-                                                        Dim formulaResult As String = printValue.GetResultValueAsString(format)
+                                                        Dim formulaResult As String = value.GetResultValueAsString(format)
                                                         inhalt = Trim(inhalt & " " & formulaResult)
                                                     Catch ex As Exception
 

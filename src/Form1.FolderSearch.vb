@@ -51,7 +51,7 @@ Partial Public Class Form1
         Dim dateiname_ok(1000) As String
 
         Dim i, j As Integer
-        Dim f, dd As String
+        Dim f As String
         Dim files As New List(Of String)()
 
         'Dateiliste erzeugen
@@ -271,8 +271,6 @@ Partial Public Class Form1
                          .FindWithin = FindWithin.Workbook
                      }
 
-                            Dim findResult As Telerik.Windows.Documents.Spreadsheet.Model.FindResult = workbook.Find(findOptions)
-
                             Dim findResults5 As IEnumerable(Of Telerik.Windows.Documents.Spreadsheet.Model.FindResult) = workbook.FindAll(findOptions)
                             If findResults5.Count > 0 Then
                                 GoTo Zweiter
@@ -307,8 +305,6 @@ Zweiter:
                         .FindWhat = Trim(terms(ii)),
                         .FindWithin = FindWithin.Workbook
                         }
-
-                            Dim findResult As Telerik.Windows.Documents.Spreadsheet.Model.FindResult = workbook.Find(findOptions)
 
                             Dim findResults5 As IEnumerable(Of Telerik.Windows.Documents.Spreadsheet.Model.FindResult) = workbook.FindAll(findOptions)
                             If findResults5.Count > 0 Then

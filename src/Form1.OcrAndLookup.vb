@@ -193,7 +193,6 @@ Partial Public Class Form1
 
         Dim Msg As String
         Dim Title As String, DefaultValue As String = ""
-        Dim Response As System.Windows.Forms.DialogResult
         Dim deletefilename As String
         Title = "Datei löschen"
 
@@ -202,7 +201,7 @@ Partial Public Class Form1
         Msg = deletefilename & " wirklich löschen?"   ' Set prompt.
 
         ' Display message, title, and default value.
-        Response = JNInputBox.ShowDialog(Title, Msg, "", DefaultValue, True)
+        JNInputBox.ShowDialog(Title, Msg, "", DefaultValue, True)
         ' Get user response.
 
         Select Case UCase(DefaultValue)
@@ -246,7 +245,6 @@ Partial Public Class Form1
         Dim sql As String
         Dim ds As DataSet
         Dim tb As New DataTable
-        Dim anz As Integer
         Dim fnd As String
         Dim fndb
 
@@ -281,7 +279,6 @@ Partial Public Class Form1
         End If
 
         tb = ds.Tables(0)
-        anz = tb.Rows.Count
 
         If tb.Rows.Count = 0 Then
             Return fnd
@@ -299,7 +296,6 @@ Partial Public Class Form1
         Dim sql As String
         Dim ds As DataSet
         Dim tb As New DataTable
-        Dim anz As Integer
         Dim fnd As String
         Dim fndb
 
@@ -335,7 +331,6 @@ Partial Public Class Form1
         End If
 
         tb = ds.Tables(0)
-        anz = tb.Rows.Count
 
         If tb.Rows.Count = 0 Then
             Return fnd

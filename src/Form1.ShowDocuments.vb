@@ -46,7 +46,7 @@ Partial Public Class Form1
         If e.Column.HeaderText = "Anzeige" Then
 
 
-            Dim np As String = CStr(e.Value).ToString
+            Dim np As String = CStr(e.Value)
             ' Only a path that ends in ".pdf", in any case, opens in the viewer.
             If UCase(np).EndsWith(".PDF") Then
                 RadPdfViewer2.LoadDocument(np)
@@ -143,7 +143,6 @@ Partial Public Class Form1
         Dim filepath As String
         If ds.Tables.Count <> 0 Then
             dt = ds.Tables(0)
-            Dim ll As Integer = dt.Rows.Count
             If dt.Rows.Count > 0 Then
                 Dim Buffer = dt.Rows(0)("Docbinary")
                 filepath = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData) + "\Doc2Archiv\tmp", Filename)
@@ -183,7 +182,6 @@ Partial Public Class Form1
 
         If ds.Tables.Count <> 0 Then
             dt = ds.Tables(0)
-            Dim ll As Integer = dt.Rows.Count
             ' If the id is not numeric or no row matches, filepath1 keeps the value the caller
             ' passed in, so the caller cannot tell from it whether a file was written.
             If dt.Rows.Count > 0 Then

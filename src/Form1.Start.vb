@@ -88,7 +88,6 @@ Partial Public Class Form1
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         Dim Ergebnis As String
-        Dim LoginErgebnis As DialogResult
 
         Dim password1 As String = "SEVLOCK-PASSWORD"
         Dim mySevLock As New sevLock(password1)
@@ -148,7 +147,7 @@ Partial Public Class Form1
         ' A solid style makes the panel fill use BackColor alone, so it shows the flat system
         ' control colour.
         Panel1.PanelElement.PanelFill.GradientStyle = Telerik.WinControls.GradientStyles.Solid
-        CType(Panel1.PanelElement.PanelFill, VisualElement).BackColor = System.Drawing.SystemColors.Control
+        Panel1.PanelElement.PanelFill.BackColor = System.Drawing.SystemColors.Control
         ProgressBar1.RootElement.Shape = New RoundRectShape(5)
         ProgressBar1.RootElement.ApplyShapeToControl = True
         ProgressBar2.RootElement.Shape = New RoundRectShape(5)
@@ -174,7 +173,7 @@ Partial Public Class Form1
 
         ' Only the result "OK" continues. Any other result ends the process through End, which
         ' stops execution at once without running Dispose or Finalize.
-        LoginErgebnis = LoginForm1.ShowDialog("Anmeldung", "", "", Ergebnis, True)
+        LoginForm1.ShowDialog("Anmeldung", "", "", Ergebnis, True)
         If Ergebnis = "OK" Then
         Else
             Me.Cursor = Cursors.Default
@@ -203,14 +202,13 @@ Partial Public Class Form1
 
             Servername = ""
 
-            Dim objcombo As New DescriptionTextListDataItem
             ' The range runs from 2000 to ten years past the current year. In 2025 that gives 2000
             ' to 2035, 36 entries.
-            For i As Int32 = 2000 To Int((Year(Now) + 10))
+            For i As Int32 = 2000 To Year(Now) + 10
                 Dim listItem As New RadListDataItem()
                 listItem.Text = Trim(Str((i)))
                 Me.RadDropDownList1.Items.Add(listItem)
-                CType(Me.RadDropDownList1.ListElement, VisualElement).Font = New Font("Segoe UI", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                Me.RadDropDownList1.ListElement.Font = New Font("Segoe UI", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 
                 If Year(Now).ToString = Trim(Str((i))) Then
                     ' Items were added in ascending order starting at 2000, so year i sits at
@@ -221,57 +219,57 @@ Partial Public Class Form1
 
             ' RadDropDownList3 and RadDropDownList4 get the same year range but no preselected
             ' year.
-            For i As Int32 = 2000 To Int((Year(Now) + 10))
+            For i As Int32 = 2000 To Year(Now) + 10
                 Dim listItem As New RadListDataItem()
                 listItem.Text = Trim(Str((i)))
                 Me.RadDropDownList3.Items.Add(listItem)
-                CType(Me.RadDropDownList3.ListElement, VisualElement).Font = New Font("Segoe UI", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                Me.RadDropDownList3.ListElement.Font = New Font("Segoe UI", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 
             Next
-            For i As Int32 = 2000 To Int((Year(Now) + 10))
+            For i As Int32 = 2000 To Year(Now) + 10
                 Dim listItem As New RadListDataItem()
                 listItem.Text = Trim(Str((i)))
                 Me.RadDropDownList4.Items.Add(listItem)
-                CType(Me.RadDropDownList4.ListElement, VisualElement).Font = New Font("Segoe UI", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                Me.RadDropDownList4.ListElement.Font = New Font("Segoe UI", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 
             Next
             ' This preselection depends on MonthName returning German names, which follows the
             ' current culture. RadDropDownList2 is expected to hold the twelve months in calendar
             ' order, with Januar at index 0. If no name matches, no month is preselected.
-            If MonthName(Month(Now)).ToString = "Januar" Then
+            If MonthName(Month(Now)) = "Januar" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(0)
             End If
-            If MonthName(Month(Now)).ToString = "Februar" Then
+            If MonthName(Month(Now)) = "Februar" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(1)
             End If
-            If MonthName(Month(Now)).ToString = "März" Then
+            If MonthName(Month(Now)) = "März" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(2)
             End If
-            If MonthName(Month(Now)).ToString = "April" Then
+            If MonthName(Month(Now)) = "April" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(3)
             End If
-            If MonthName(Month(Now)).ToString = "Mai" Then
+            If MonthName(Month(Now)) = "Mai" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(4)
             End If
-            If MonthName(Month(Now)).ToString = "Juni" Then
+            If MonthName(Month(Now)) = "Juni" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(5)
             End If
-            If MonthName(Month(Now)).ToString = "Juli" Then
+            If MonthName(Month(Now)) = "Juli" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(6)
             End If
-            If MonthName(Month(Now)).ToString = "August" Then
+            If MonthName(Month(Now)) = "August" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(7)
             End If
-            If MonthName(Month(Now)).ToString = "September" Then
+            If MonthName(Month(Now)) = "September" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(8)
             End If
-            If MonthName(Month(Now)).ToString = "Oktober" Then
+            If MonthName(Month(Now)) = "Oktober" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(9)
             End If
-            If MonthName(Month(Now)).ToString = "November" Then
+            If MonthName(Month(Now)) = "November" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(10)
             End If
-            If MonthName(Month(Now)).ToString = "Dezember" Then
+            If MonthName(Month(Now)) = "Dezember" Then
                 Me.RadDropDownList2.SelectedItem = RadDropDownList2.Items(11)
             End If
         End If
@@ -420,7 +418,6 @@ Partial Public Class Form1
                     sqlda1.SelectCommand.Parameters.AddWithValue("@BenutzerID", LoginForm1.UserID)
                     Table1 = New DataSet()
                     sqlda1.Fill(Table1)
-                    dt1 = New DataTable
                     dt1 = Table1.Tables(0)
 
                     Dim items As New List(Of Item)()
@@ -456,7 +453,6 @@ Partial Public Class Form1
                     sqlda2.SelectCommand.Parameters.AddWithValue("@BenutzerID", LoginForm1.UserID)
                     Table1 = New DataSet()
                     sqlda2.Fill(Table1)
-                    dt1 = New DataTable
                     dt1 = Table1.Tables(0)
 
                     Dim items As New List(Of Item)()

@@ -351,16 +351,12 @@ Partial Public Class Form1
 
 
         Dim user_Input As String
-        Dim result As DialogResult
-        Dim strinput1 As String
         Dim error_text2 As String
         user_Input = ""
 
-        result = JNInputBox.ShowDialog("Dokument löschen", "Dokument im Archiv wirklich löschen?", "", user_Input, True)
+        JNInputBox.ShowDialog("Dokument löschen", "Dokument im Archiv wirklich löschen?", "", user_Input, True)
 
-        strinput1 = user_Input
-
-        If UCase(strinput1) <> "J" Then
+        If UCase(user_Input) <> "J" Then
             Exit Sub
         End If
 
@@ -414,7 +410,6 @@ Partial Public Class Form1
 
     Private Sub RadButton2_Click(sender As Object, e As EventArgs) Handles RadButton2.Click
 
-        Dim result As DialogResult
         Dim fdg As Microsoft.Win32.OpenFileDialog = New Microsoft.Win32.OpenFileDialog
         fdg.FileName = ""
         fdg.Filter = "Office Dateien|*.doc;*.docx;*.xls;*.xlsx;*.htm;*.html;*.pdf;*.rtf;*.txt;*.xml"
@@ -429,7 +424,7 @@ Partial Public Class Form1
         ficount = 0
         Me.Cursor = Cursors.WaitCursor
 
-        result = fdg.ShowDialog()
+        fdg.ShowDialog()
         Me.Cursor = Cursors.Default
 
         If fdg.FileNames.Length > 255 Then
@@ -439,7 +434,7 @@ Partial Public Class Form1
         End If
 
         For i As Integer = 0 To fdg.FileNames.Length - 1
-            files1(i) = fdg.FileNames(i).ToString
+            files1(i) = fdg.FileNames(i)
         Next
 
         ficount = fdg.FileNames.Length

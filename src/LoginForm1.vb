@@ -152,27 +152,27 @@ Public Class LoginForm1
         VButton1.BackColor = Color.Transparent
         VButton1.ButtonElement.Shape = New RoundRectShape(5)
         VButton1.ButtonElement.ButtonFillElement.GradientStyle = GradientStyles.Solid
-        CType(VButton1.ButtonElement.ButtonFillElement, VisualElement).BackColor = Color.FromArgb(228, 215, 204)
+        VButton1.ButtonElement.ButtonFillElement.BackColor = Color.FromArgb(228, 215, 204)
 
         VButton2.BackColor = Color.Transparent
         VButton2.ButtonElement.Shape = New RoundRectShape(5)
         VButton2.ButtonElement.ButtonFillElement.GradientStyle = GradientStyles.Solid
-        CType(VButton2.ButtonElement.ButtonFillElement, VisualElement).BackColor = Color.FromArgb(228, 215, 204)
+        VButton2.ButtonElement.ButtonFillElement.BackColor = Color.FromArgb(228, 215, 204)
 
         But_OK.BackColor = Color.Transparent
         But_OK.ButtonElement.Shape = New RoundRectShape(5)
         But_OK.ButtonElement.ButtonFillElement.GradientStyle = GradientStyles.Solid
-        CType(But_OK.ButtonElement.ButtonFillElement, VisualElement).BackColor = Color.FromArgb(228, 215, 204)
+        But_OK.ButtonElement.ButtonFillElement.BackColor = Color.FromArgb(228, 215, 204)
 
         VTextBox1.BackColor = Color.Transparent
         VTextBox1.TextBoxElement.Shape = New RoundRectShape(5)
-        CType(VTextBox1.TextBoxElement.Fill, Telerik.WinControls.Primitives.FillPrimitive).GradientStyle = GradientStyles.Solid
-        CType(VTextBox1.TextBoxElement.Fill, VisualElement).BackColor = Color.FromArgb(255, 255, 255)
+        VTextBox1.TextBoxElement.Fill.GradientStyle = GradientStyles.Solid
+        VTextBox1.TextBoxElement.Fill.BackColor = Color.FromArgb(255, 255, 255)
 
         VTextBox2.BackColor = Color.Transparent
         VTextBox2.TextBoxElement.Shape = New RoundRectShape(5)
-        CType(VTextBox2.TextBoxElement.Fill, Telerik.WinControls.Primitives.FillPrimitive).GradientStyle = GradientStyles.Solid
-        CType(VTextBox2.TextBoxElement.Fill, VisualElement).BackColor = Color.FromArgb(255, 255, 255)
+        VTextBox2.TextBoxElement.Fill.GradientStyle = GradientStyles.Solid
+        VTextBox2.TextBoxElement.Fill.BackColor = Color.FromArgb(255, 255, 255)
 
     End Sub
 
@@ -287,15 +287,12 @@ Public Class LoginForm1
 
     Private Sub GetIPAddress(ByVal Sname As String, ByRef IP As String)
         'macht aus dem Servername1 bei Bedarf die IP
-        Dim Server As String = Sname
         Dim ipAddress As System.Net.IPAddress() = {}
         Try
-            ipAddress = System.Net.Dns.GetHostAddresses(Server)
+            ipAddress = System.Net.Dns.GetHostAddresses(Sname)
         Catch ex As System.Net.Sockets.SocketException
             ' Without an address the server name stays as it was entered.
         End Try
-        Dim result As String = String.Empty
-
         Dim nummer As Integer
         nummer = 0
         IP = ""
@@ -303,7 +300,6 @@ Public Class LoginForm1
         For Each adresse As System.Net.IPAddress In ipAddress
             If nummer = 0 Then IP = adresse.ToString
 
-            result &= adresse.ToString
             nummer = nummer + 1
         Next
     End Sub
@@ -413,7 +409,7 @@ Public Class LoginForm1
 
         Copyright.Text = "©renverel Software- u. IT-Beratung, 2021-" & Year(Now())
 
-        Dim oProcessname As String = Process.GetCurrentProcess.ProcessName.ToString 'according to Microsoft process names are not case sensitive
+        Dim oProcessname As String = Process.GetCurrentProcess.ProcessName 'according to Microsoft process names are not case sensitive
         Dim ProcessListe() As Process
 
         ProcessListe = Process.GetProcessesByName(oProcessname)
@@ -693,7 +689,7 @@ Public Class LoginForm1
         myAlt = ""
         myNew = ""
         Dim myText As String = "Bitte geben Sie Ihr altes und neues Passwort ein:"
-        Dim myErgebnis As DialogResult = Passwort.ShowDialog("Kennwortänderung", myText, myAlt, myNew, myAlt, myNew, True)
+        Passwort.ShowDialog("Kennwortänderung", myText, myAlt, myNew, myAlt, myNew, True)
 
     End Sub
 

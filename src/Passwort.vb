@@ -19,25 +19,25 @@ Public Class Passwort
         ThemeResolutionService.LoadPackageFile(My.Application.Info.DirectoryPath + "\images\Office2019LightOrange.tssp")
         ThemeResolutionService.ApplicationThemeName = "Office2019LightOrange"
         Me.But_OK.BackColor = Color.Transparent
-        DirectCast(Me.But_OK.ButtonElement, RadButtonElement).Shape = New RoundRectShape(5)
+        Me.But_OK.ButtonElement.Shape = New RoundRectShape(5)
         Me.But_OK.ButtonElement.ButtonFillElement.GradientStyle = GradientStyles.Solid
-        DirectCast(Me.But_OK.ButtonElement.ButtonFillElement, VisualElement).BackColor = Color.FromArgb(228, 215, 204)
+        Me.But_OK.ButtonElement.ButtonFillElement.BackColor = Color.FromArgb(228, 215, 204)
         Me.But_Cancel.BackColor = Color.Transparent
-        DirectCast(Me.But_Cancel.ButtonElement, RadButtonElement).Shape = New RoundRectShape(5)
+        Me.But_Cancel.ButtonElement.Shape = New RoundRectShape(5)
         Me.But_Cancel.ButtonElement.ButtonFillElement.GradientStyle = GradientStyles.Solid
-        DirectCast(Me.But_Cancel.ButtonElement.ButtonFillElement, VisualElement).BackColor = Color.FromArgb(228, 215, 204)
+        Me.But_Cancel.ButtonElement.ButtonFillElement.BackColor = Color.FromArgb(228, 215, 204)
         Me.altes_PW.BackColor = Color.Transparent
-        DirectCast(Me.altes_PW.TextBoxElement, RadElement).Shape = New RoundRectShape(5)
+        Me.altes_PW.TextBoxElement.Shape = New RoundRectShape(5)
         Me.altes_PW.TextBoxElement.Fill.GradientStyle = GradientStyles.Solid
-        DirectCast(Me.altes_PW.TextBoxElement.Fill, VisualElement).BackColor = Color.FromArgb(255, 255, 255)
+        Me.altes_PW.TextBoxElement.Fill.BackColor = Color.FromArgb(255, 255, 255)
         Me.VTextBox1.BackColor = Color.Transparent
-        DirectCast(Me.VTextBox1.TextBoxElement, RadElement).Shape = New RoundRectShape(5)
+        Me.VTextBox1.TextBoxElement.Shape = New RoundRectShape(5)
         Me.VTextBox1.TextBoxElement.Fill.GradientStyle = GradientStyles.Solid
-        DirectCast(Me.VTextBox1.TextBoxElement.Fill, VisualElement).BackColor = Color.FromArgb(255, 255, 255)
+        Me.VTextBox1.TextBoxElement.Fill.BackColor = Color.FromArgb(255, 255, 255)
         Me.VTextBox2.BackColor = Color.Transparent
-        DirectCast(Me.VTextBox2.TextBoxElement, RadElement).Shape = New RoundRectShape(5)
+        Me.VTextBox2.TextBoxElement.Shape = New RoundRectShape(5)
         Me.VTextBox2.TextBoxElement.Fill.GradientStyle = GradientStyles.Solid
-        DirectCast(Me.VTextBox2.TextBoxElement.Fill, VisualElement).BackColor = Color.FromArgb(255, 255, 255)
+        Me.VTextBox2.TextBoxElement.Fill.BackColor = Color.FromArgb(255, 255, 255)
 
     End Sub
 
