@@ -80,7 +80,7 @@ Partial Public Class Form1
             Downloadfile = True
             If MsgBox("Information:" & vbCrLf & "Ein Update von Version " & System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString() & " auf Version " & strversion & "ist verfügbar und kann jetzt installiert werden!" & vbCrLf &
             "Die bisherige Version wird automatisch entfernt und die Neue installiert." & vbCrLf &
-            "Ihre Konfiguration und Ihre Daten bleiben erhalten.", vbYesNo) = 6 Then
+            "Ihre Konfiguration und Ihre Daten bleiben erhalten.", vbYesNo) = MsgBoxResult.Yes Then
                 Downloadfile = True
             Else
                 Downloadfile = False

@@ -64,7 +64,7 @@ Public Class InputBox
     Private Sub VTextBox1_KeyDown(sender As Object, e As KeyPressEventArgs) Handles VTextBox1.KeyPress
         ' Enter is swallowed and only moves focus to OK; the dialog stays open until OK is
         ' pressed.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Return) Then
             e.Handled = True
             But_OK.Focus()
         End If

@@ -694,14 +694,14 @@ Public Class LoginForm1
     End Sub
 
     Private Sub VTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles VTextBox1.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Return) Then
             e.Handled = True
             Me.VTextBox2.Focus()
         End If
     End Sub
 
     Private Sub VTextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles VTextBox2.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Return) Then
             e.Handled = True
             Me.But_OK.PerformClick()
         End If
