@@ -18,7 +18,6 @@ Partial Public Class Einstellungen
         Dim Inp As String
         Dim Frage As String
         Dim btext As String
-        Dim oJN As String
 
 
         If MS_SQLServer.Text = "" And MariaDBServer.Text = "" Then
@@ -109,10 +108,9 @@ Partial Public Class Einstellungen
                     ' Only the text written back into Inp is evaluated; the DialogResult is
                     ' ignored.
                     JNInputBox.ShowDialog("Einstellungen speichern", Frage, "", Inp, True)
-                    oJN = Inp
 
                     ' UCase makes "j" count as well; any other answer skips saving.
-                    If UCase(oJN) = "J" Then
+                    If UCase(Inp) = "J" Then
                         RadButton2_Click(sender, e)
                     End If
 
@@ -153,9 +151,8 @@ Partial Public Class Einstellungen
 
                     Frage = "Ihre Datenbank ist bereits vorhanden. Setzen Sie sich mit dem Systemadministrator ín Verbindung oder speichern Sie diese Einstellungen."
                     JNInputBox.ShowDialog("Einstellungen speichern?", Frage, "", Inp, True)
-                    oJN = Inp
 
-                    If UCase(oJN) = "J" Then
+                    If UCase(Inp) = "J" Then
                         RadButton2_Click(sender, e)
                     End If
 
@@ -173,10 +170,9 @@ Partial Public Class Einstellungen
 
         Frage = "Archivdatenbank initialisieren?"
         JNInputBox.ShowDialog("Datenbankinitialisierung", Frage, "", Inp, True)
-        oJN = Inp
 
         ' Everything other than "J" or "j", including an empty answer, counts as declining.
-        If UCase(oJN) <> "J" Then
+        If UCase(Inp) <> "J" Then
             If MS_SQLServer.Text <> "" And MariaDBServer.Text = "" Then
                 Dim selectSQL As String
 
@@ -215,7 +211,7 @@ Partial Public Class Einstellungen
             ' server.
             Exit Sub
         Else
-            If UCase(oJN) = "J" Then
+            If UCase(Inp) = "J" Then
                 ' Errors returned as text are handled after each step; the Catch only covers
                 ' exceptions thrown by the helpers.
                 Try

@@ -100,7 +100,6 @@ Partial Public Class Form1
 
 
             Dim terms As Object
-            Dim find As Boolean
             Dim table = New DataTable
 
             table.Columns.Add("Id", GetType(Integer))
@@ -157,8 +156,7 @@ Partial Public Class Form1
                         ' separately.
                         If subocrtest(elem) = False Then
                             subocr(elem, terms, elem)
-                            find = find1
-                            If find = True Then
+                            If find1 = True Then
                                 i = i + 1
                                 dateiname_ok(i) = elem
 
@@ -201,8 +199,7 @@ Partial Public Class Form1
                                     find1 = False
                                     subocr(f, terms, elem)
                                     My.Computer.FileSystem.DeleteFile(f)
-                                    find = find1
-                                    If find = True Then
+                                    If find1 = True Then
                                         i = i + 1
                                         dateiname_ok(i) = elem
 
